@@ -1,0 +1,4 @@
+Partial Class Registrazione
+    Inherits System.Windows.Forms.Form
+
+End Class
