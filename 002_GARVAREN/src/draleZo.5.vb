@@ -3,42 +3,6 @@
 Partial Public Class draleZo
     Inherits System.Windows.Forms.UserControl
 
-    Friend WithEvents lblRequired As System.Windows.Forms.Label
-    Friend WithEvents lblSeparator As System.Windows.Forms.Label
-
-    ''' <summary>
-    ''' Tracing needs both the DEBUG constant, which is forced on at the top of this file, and this
-    ''' flag.
-    ''' </summary>
-    Private _DebugInCorso As Boolean
-    Private _FieldType As GARVAREN.opz_TipoCampo
-    Private _defaultValue As GARVAREN.opz_DefaultValue
-    ''' <summary>
-    ''' Used both as a default for empty input and as a bound in _Valore_MinMaxCheck, so it must be
-    ''' parseable as the field's type.
-    ''' </summary>
-    Private _maxValue As Object
-    Private _minValue As Object
-    Private _value As String
-
-    Private _fieldFormat As String
-
-    Private _FieldRemoveBlank As Boolean
-    Private _hasChanged As Boolean
-    Private _text As String
-
-    Private _RequiredField As Boolean
-    Private _RequiredField_Status As Boolean
-    Private _RequiredField_ColorOK As Color
-    Private _RequiredField_ColorKO As Color
-
-    Private _ClasseDati_ErroreCampo As Boolean
-
-    ''' <summary>
-    ''' Sentinel written by _Check_Date when the input is empty. _FieldCheckRequired treats a date
-    ''' equal to 1 January 1900 as missing, so the two must stay in step.
-    ''' </summary>
-    Private Const _HiddenDateValue As String = "01/01/1900"
 
 #Region "METODI PRIVATI"
 
