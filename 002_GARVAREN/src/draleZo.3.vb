@@ -337,12 +337,12 @@ Partial Public Class draleZo
         End If
     End Sub
 
-    Private Sub txtTesto_Click(sender As Object, e As System.EventArgs) Handles txtTesto.Click, Me.Click
+    Private Sub txtTesto_Click(sender As Object, e As System.EventArgs) Handles txtTesto.Click, MyBase.Click
         txtTesto_SelezionaTutto(sender)
         RaiseEvent Click(Me, New System.EventArgs)
     End Sub
 
-    Private Sub txtTesto_DoubleClick(sender As Object, e As System.EventArgs) Handles txtTesto.DoubleClick, Me.DoubleClick
+    Private Sub txtTesto_DoubleClick(sender As Object, e As System.EventArgs) Handles txtTesto.DoubleClick, MyBase.DoubleClick
         txtTesto_SelezionaTutto(Me)
         RaiseEvent DoubleClick(Me, e)
     End Sub

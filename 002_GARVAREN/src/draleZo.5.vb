@@ -108,7 +108,7 @@ Partial Public Class draleZo
         Try
             If Stringa.ToString.Length > 0 Then
                 ' stringa contiene qualcosa
-                If giorno = 0 Then giorno = Day(Today)
+                If giorno = 0 Then giorno = Today.Day
                 If mese < 1 Or mese > 12 Then mese = Month(Today)
                 If anno = 0 Then anno = Year(Today)
                 data = CStr(DateSerial(anno, mese, giorno))

@@ -26,7 +26,7 @@ Partial Class SearchPanel
         Me.CancelButton = New System.Windows.Forms.Button()
         Me.flag_gotoFoundValue = New System.Windows.Forms.CheckBox()
         Me.flag_CaseSensitive = New System.Windows.Forms.CheckBox()
-        Me.GarvarenTextBOX1 = New GARVAREN.garvarenTextBOX()
+        Me.GarvarenTextBOX1 = New GARVAREN.draleZo()
         Me.btnCerca = New System.Windows.Forms.Button()
         Me.btnCercaP = New System.Windows.Forms.Button()
         Me.cmbColonne = New DevExpress.XtraEditors.ComboBoxEdit()
@@ -92,7 +92,7 @@ Partial Class SearchPanel
         '
         'GarvarenTextBOX1
         '
-        Me.GarvarenTextBOX1.Alignment = GARVAREN.opz_Alignment.sx
+        Me.GarvarenTextBOX1.Alignment = GARVAREN.opz_Alignment.a_Left
         Me.GarvarenTextBOX1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GarvarenTextBOX1.AutoSelection = True
@@ -101,25 +101,25 @@ Partial Class SearchPanel
         Me.GarvarenTextBOX1.BorderColor_Active = System.Drawing.Color.Blue
         Me.GarvarenTextBOX1.BorderColor_Error = System.Drawing.Color.Red
         Me.GarvarenTextBOX1.ButtonCaption = ""
-        Me.GarvarenTextBOX1.ButtonKeyCode = GARVAREN.opz_TastiFunzione.F4
+        Me.GarvarenTextBOX1.ButtonKeyCode = GARVAREN.opz_TastiFunzione.tf_F04
         Me.GarvarenTextBOX1.ButtonPicture = Nothing
         Me.GarvarenTextBOX1.Check_Value = False
         Me.GarvarenTextBOX1.CheckBox = False
-        Me.GarvarenTextBOX1.CheckKeyCode = GARVAREN.opz_TastiFunzione.F12
+        Me.GarvarenTextBOX1.CheckKeyCode = GARVAREN.opz_TastiFunzione.tf_F12
         Me.GarvarenTextBOX1.ClasseDati = Nothing
         Me.GarvarenTextBOX1.ClasseDati_Automatismi = False
         Me.GarvarenTextBOX1.classeDati_RisultatoCampo = "Codice"
         Me.GarvarenTextBOX1.classeDati_RisultatoLabel = "Descrizione"
-        Me.GarvarenTextBOX1.ColorScheme = GARVAREN.opz_ColorScheme.Standard
+        Me.GarvarenTextBOX1.ColorScheme = GARVAREN.opz_ColorScheme.cs_UseRegistrySettings
         Me.GarvarenTextBOX1.Date_Day = 0
         Me.GarvarenTextBOX1.Date_Month = "0"
         Me.GarvarenTextBOX1.Date_Year = "0"
-        Me.GarvarenTextBOX1.DefaultValue = GARVAREN.opz_DefaultValue.Nessuno
-        Me.GarvarenTextBOX1.ExecuteButton = GARVAREN.opz_TastiFunzione.F11
+        Me.GarvarenTextBOX1.DefaultValue = GARVAREN.opz_DefaultValue.dv_None
+        Me.GarvarenTextBOX1.ExecuteButton = GARVAREN.opz_TastiFunzione.tf_F11
         Me.GarvarenTextBOX1.ExecuteCommand = ""
         Me.GarvarenTextBOX1.ExecuteDescription = ""
         Me.GarvarenTextBOX1.FieldFormat = ""
-        Me.GarvarenTextBOX1.FieldType = GARVAREN.opz_TipoCampo.Testo
+        Me.GarvarenTextBOX1.FieldType = GARVAREN.opz_TipoCampo.t_Text
         Me.GarvarenTextBOX1.FormattedText = ""
         Me.GarvarenTextBOX1.FreeText01 = Nothing
         Me.GarvarenTextBOX1.FreeText02 = Nothing
@@ -127,11 +127,11 @@ Partial Class SearchPanel
         Me.GarvarenTextBOX1.FreeText04 = Nothing
         Me.GarvarenTextBOX1.FreeText05 = Nothing
         Me.GarvarenTextBOX1.HasChanged = True
-        Me.GarvarenTextBOX1.HasChanged_Control = GARVAREN.opz_ChangedValue.Automatico
+        Me.GarvarenTextBOX1.HasChanged_Control = GARVAREN.opz_ChangedValue.cv_Change
         Me.GarvarenTextBOX1.HideButton = False
         Me.GarvarenTextBOX1.Label_FormattazioneAutomatica = True
         Me.GarvarenTextBOX1.Label_Oggetto = Nothing
-        Me.GarvarenTextBOX1.Label_StileFormattazione = GARVAREN.opz_StileFormattazione.Grassetto
+        Me.GarvarenTextBOX1.Label_StileFormattazione = GARVAREN.opz_StileFormattazione.ofStyle_Flat
         Me.GarvarenTextBOX1.Label_Text = ""
         Me.GarvarenTextBOX1.Location = New System.Drawing.Point(114, 44)
         Me.GarvarenTextBOX1.Margin = New System.Windows.Forms.Padding(0)
@@ -157,7 +157,7 @@ Partial Class SearchPanel
         Me.GarvarenTextBOX1.Size = New System.Drawing.Size(357, 21)
         Me.GarvarenTextBOX1.SQLFilter = False
         Me.GarvarenTextBOX1.TabIndex = 8
-        Me.GarvarenTextBOX1.TextAlign = GARVAREN.opz_Alignment.sx
+        Me.GarvarenTextBOX1.TextAlign = GARVAREN.opz_Alignment.a_Left
         Me.GarvarenTextBOX1.Time_Hours = 0
         Me.GarvarenTextBOX1.Time_Minute = 0
         Me.GarvarenTextBOX1.Time_Seconds = 0
@@ -256,7 +256,7 @@ Partial Class SearchPanel
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Public WithEvents CancelButton As System.Windows.Forms.Button
-    Friend WithEvents GarvarenTextBOX1 As GARVAREN.garvarenTextBOX
+    Friend WithEvents GarvarenTextBOX1 As GARVAREN.draleZo
     Friend WithEvents flag_CaseSensitive As CheckBox
     Public WithEvents btnCerca As Button
     Friend WithEvents flag_gotoFoundValue As CheckBox
