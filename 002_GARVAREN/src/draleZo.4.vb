@@ -288,6 +288,7 @@ Partial Public Class draleZo
         ' The flag stays set only while this method writes txtTesto.Text. It is cleared at the end
         ' even when a conversion throws, because the Try swallows the exception.
         _TextShowing = True
+        _ValoreAccettato = _value
 
         If _DebugInCorso Then Debug.Print(Me.Name.ToString & " Mostra_Risultato")
         ' A blank or whitespace-only value empties the box for every field type, so an empty value

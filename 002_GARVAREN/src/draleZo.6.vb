@@ -24,8 +24,9 @@ Partial Public Class draleZo
         Try
             If _DebugInCorso Then System.Diagnostics.Debug.Print(Me.Name.ToString + " _FieldValidating")
 
-            ' Kept so a rejected entry can roll back to the last accepted value.
-            Dim old_value As String = _value
+            ' Kept so a rejected entry can roll back to the last accepted value (the last one shown:
+            ' typing has already overwritten _value).
+            Dim old_value As String = _ValoreAccettato
 
             _value = _ControllaValore(Me.txtTesto.Text)
 

@@ -7,6 +7,8 @@ Partial Public Class draleZo
     Dim _BorderColor_Active As System.Drawing.Color
     ' Impedisce che il ripristino del check rientri in ckField_CheckedChanged
     Dim _changingCheck As Boolean
+    ' Ultimo valore mostrato (Mostra_Risultato): _FieldValidating vi ritorna se il valore digitato e' fuori limite
+    Dim _ValoreAccettato As String
     ' Codice del programma della form che ospita il controllo (letto al Load)
     Dim _CodiceProgramma As String = ""
 
