@@ -117,34 +117,69 @@ Public Class DraleZoTests
         Assert.Equal(Color.LimeGreen, barra.BackColor)
     End Sub
 
+    ''' <summary>
+    ''' Le finestre modali bloccano: un timer, che gira nel loro ciclo di messaggi, aspetta la
+    ''' finestra col nome dato e vi esegue Azione (che la chiude); dopo 5 secondi si arrende.
+    ''' </summary>
+    Private Function ConDialogo(ByVal Nome As String, ByVal Azione As Action(Of Form)) As System.Windows.Forms.Timer
+        Dim attese As Integer = 0
+        Dim controllo As New System.Windows.Forms.Timer() With {.Interval = 50}
+        AddHandler controllo.Tick,
+            Sub()
+                attese += 1
+                Dim finestra As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = Nome AndAlso f.Visible)
+                If finestra Is Nothing AndAlso attese < 100 Then Return
+                controllo.Stop()
+                If finestra IsNot Nothing Then Azione(finestra)
+            End Sub
+        controllo.Start()
+        Return controllo
+    End Function
+
+    Private Shared Function Trova(Of T As Control)(ByVal Finestra As Form, ByVal Nome As String) As T
+        Return CType(Finestra.Controls.Find(Nome, True)(0), T)
+    End Function
+
     <Fact>
     Public Sub F2_MostraLaGuidaDelCampoData()
         Apri(opz_TipoCampo.t_Date)
         Dim righe As New List(Of String)
-        Dim attese As Integer = 0
-        Dim controllo As New System.Windows.Forms.Timer() With {.Interval = 50}
-        ' La guida e' modale: la legge e la chiude con "Chiudi" un timer che gira nel suo ciclo.
-        AddHandler controllo.Tick,
-            Sub()
-                attese += 1
-                Dim guida As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = "frmGuida" AndAlso f.Visible)
-                If guida Is Nothing AndAlso attese < 100 Then Return
-                controllo.Stop()
-                If guida Is Nothing Then Return
-                For Each riga In CType(guida.Controls.Find("funzioni", True)(0), ListBox).Items
-                    righe.Add(riga.ToString)
-                Next
-                CType(guida.Controls.Find("CancelButton", True)(0), Button).PerformClick()
-            End Sub
-        controllo.Start()
-
-        PremiTasto(Keys.F2)
-        controllo.Dispose()
+        Using ConDialogo("frmGuida", Sub(guida)
+                                         righe.AddRange(Trova(Of ListBox)(guida, "funzioni").Items.Cast(Of Object).Select(Function(r) r.ToString))
+                                         Trova(Of Button)(guida, "CancelButton").PerformClick()
+                                     End Sub)
+            PremiTasto(Keys.F2)
+        End Using
 
         Assert.Contains("Campo Data [Scadenza]", righe)
         Assert.Contains("Valore minimo ammesso: 01/01/1900", righe)
         Assert.Contains("Valore massimo ammesso: 31/12/2079", righe)
         Assert.Contains("[Pagina Su] - Incrementa di 1 mese la data", righe)
+    End Sub
+
+    <Fact>
+    Public Sub Calendario_LaDataSceltaVaNelCampo()
+        Apri(opz_TipoCampo.t_Date)
+        _Campo.ShowCalendarButton = True
+        Digita("15052026")
+        Dim aperta As Date
+        Using ConDialogo("frmCalendario", Sub(calendario)
+                                              Dim mese = Trova(Of MonthCalendar)(calendario, "Calendario")
+                                              aperta = mese.SelectionStart
+                                              mese.SetDate(New Date(2026, 6, 3))
+                                              Trova(Of Button)(calendario, "OKButton").PerformClick()
+                                          End Sub)
+            _Modulo.Clicca(_Campo.Controls.Find("btnCalendar", True)(0))
+        End Using
+
+        Assert.Equal(New Date(2026, 5, 15), aperta)
+        Assert.Equal("03/06/2026", Casella.Text)
+        Assert.Equal(New Date(2026, 6, 3), _Campo.Value)
+    End Sub
+
+    <Fact>
+    Public Sub ImportoInLettere_RestituisceIlTesto()
+        Assert.Equal("milleduecentotrentaquattro/50 euro", _Campo.Utility_NumToWord(1234.5, "euro", 0))
     End Sub
 
     <Fact>

@@ -76,7 +76,7 @@ Partial Public Class draleZo
     End Sub
 
     Public Function Utility_NumToWord(cValore As Double, cValuta As String, cFormato As Byte)
-        Converti_NumeroInLettere(cValore, cValuta, cFormato)
+        Return Converti_NumeroInLettere(cValore, cValuta, cFormato)
     End Function
 
     Public Sub ShowHelp()

@@ -82,17 +82,17 @@ Partial Public Class draleZo
             If miliardi = 1 Then
                 risultato &= "unmiliardo"
             ElseIf miliardi > 1 Then
-                risultato &= _Lettere_Centinaia(miliardi) & "miliardi"
+                risultato &= _Lettere_Multiplo(miliardi) & "miliardi"
             End If
             If milioni = 1 Then
                 risultato &= "unmilione"
             ElseIf milioni > 1 Then
-                risultato &= _Lettere_Centinaia(milioni) & "milioni"
+                risultato &= _Lettere_Multiplo(milioni) & "milioni"
             End If
             If migliaia = 1 Then
                 risultato &= "mille"
             ElseIf migliaia > 1 Then
-                risultato &= _Lettere_Centinaia(migliaia) & "mila"
+                risultato &= _Lettere_Multiplo(migliaia) & "mila"
             End If
             risultato &= _Lettere_Centinaia(unita)
             ' "tre" in fondo a un numero composto prende l'accento: ventitré, centotré
@@ -110,6 +110,15 @@ Partial Public Class draleZo
         Else
             Return risultato.ToLower
         End If
+    End Function
+
+    ''' <summary>
+    ''' Centinaia davanti a mila/milioni/miliardi: "uno" finale perde la o (ventunmila).
+    ''' </summary>
+    Private Function _Lettere_Multiplo(ByVal Numero As Long) As String
+        Dim testo As String = _Lettere_Centinaia(Numero)
+        If testo.EndsWith("uno") Then testo = testo.Substring(0, testo.Length - 1)
+        Return testo
     End Function
 
     ''' <summary>
