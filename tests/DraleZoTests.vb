@@ -60,6 +60,10 @@ Public Class DraleZoTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Tasto premuto nel campo: SendKeys sotto Mono non arriva alle finestre di Xvfb, quindi il
+    ''' KeyDown della casella e' sollevato dal suo OnKeyDown.
+    ''' </summary>
     Private Sub PremiTasto(ByVal Tasto As Keys)
         Casella.Focus()
         Application.DoEvents()
@@ -69,7 +73,7 @@ Public Class DraleZoTests
 
     <Theory>
     <InlineData(opz_TipoCampo.t_Date, "3004", "30/04/*")>
-    <InlineData(opz_TipoCampo.t_Time, "930", "09:03:00")>
+    <InlineData(opz_TipoCampo.t_Time, "930", "09:03:00")>    ' tre cifre: ora, minuti, secondi di una cifra
     <InlineData(opz_TipoCampo.t_Integer, "1234", "1.234")>
     <InlineData(opz_TipoCampo.t_Float, "3,789", "3,78")>
     Public Sub ValoreDigitato_FormattatoAllUscitaDalCampo(ByVal Tipo As opz_TipoCampo, ByVal Digitato As String, ByVal Atteso As String)
