@@ -12,9 +12,9 @@ Partial Class MenuPrincipale
     Friend WithEvents tabRecordPresenze As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents tabUtenti As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents tabPresenze As DevExpress.XtraTab.XtraTabPage
-    Friend WithEvents Collaboratori As GARVAREN.ipsGriglia
+    Friend WithEvents Collaboratori As GARVAREN.milaBex
     Friend WithEvents SheetView3 As FarPoint.Win.Spread.SheetView
-    Friend WithEvents RiepilogoPresenze As GARVAREN.ipsGriglia
+    Friend WithEvents RiepilogoPresenze As GARVAREN.milaBex
     Friend WithEvents Griglia_Sheet1 As FarPoint.Win.Spread.SheetView
     Friend WithEvents OblaVex1 As oblaVex.oblaVex
     Friend WithEvents GalleVel As oblaVex.oblaVex

@@ -504,7 +504,7 @@ Partial Public Class MenuPrincipale
 
     End Sub
 
-    Private Function cmDialog_Save(ByVal TipoFile As _TipoFile, tGriglia As GARVAREN.ipsGriglia, Optional ByVal CodiceTracciato As String = "") As RispostaFunzioni
+    Private Function cmDialog_Save(ByVal TipoFile As _TipoFile, tGriglia As GARVAREN.milaBex, Optional ByVal CodiceTracciato As String = "") As RispostaFunzioni
 
         Dim Risposta As New RispostaFunzioni
 
@@ -604,7 +604,7 @@ Partial Public Class MenuPrincipale
 
     End Function
 
-    Private Function cmDialog_Load(ByVal TipoFile As _TipoFile, tGriglia As GARVAREN.ipsGriglia) As RispostaFunzioni
+    Private Function cmDialog_Load(ByVal TipoFile As _TipoFile, tGriglia As GARVAREN.milaBex) As RispostaFunzioni
 
         Dim Risposta As New RispostaFunzioni
         Risposta.Errore = False

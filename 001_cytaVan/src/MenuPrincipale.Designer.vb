@@ -9,7 +9,7 @@ Partial Class MenuPrincipale
     Friend WithEvents SB_Terminale As DevExpress.XtraBars.BarStaticItem
     Friend WithEvents SB_Azienda As DevExpress.XtraBars.BarStaticItem
     Friend WithEvents mdiCerca As DevExpress.XtraBars.BarEditItem
-    Friend WithEvents Presenze As GARVAREN.ipsGriglia
+    Friend WithEvents Presenze As GARVAREN.milaBex
     Friend WithEvents SheetView1 As FarPoint.Win.Spread.SheetView
     Friend WithEvents PopupMenu1 As DevExpress.XtraBars.PopupMenu
     Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem

@@ -48,7 +48,7 @@ Partial Public Class MenuPrincipale
     ''' This is a sub-menu rather than a button, unlike the other btnPresenze_Save entries.
     ''' </summary>
     Friend WithEvents btnPresenze_SavePersonalizzato As DevExpress.XtraBars.BarSubItem
-    Friend WithEvents Scaduti As GARVAREN.garvarenGriglia
+    Friend WithEvents Scaduti As GARVAREN.milaBex
     Friend WithEvents SheetView4 As FarPoint.Win.Spread.SheetView
     Friend WithEvents btnGaranzia_Estendi As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents panelGaranzia As DevExpress.XtraEditors.PanelControl

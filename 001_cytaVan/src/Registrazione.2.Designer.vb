@@ -100,7 +100,7 @@ Partial Class Registrazione
         Me.textNomeUtente = New GARVAREN.ipsTextBOX()
         Me.textUsername = New System.Windows.Forms.Label()
         Me.panelNumSeriali = New System.Windows.Forms.Panel()
-        Me.Griglia = New GARVAREN.ipsGriglia()
+        Me.Griglia = New GARVAREN.milaBex()
         Me.Griglia_Sheet1 = New FarPoint.Win.Spread.SheetView()
         Me.Panel16 = New System.Windows.Forms.Panel()
         Me.btnRefreshDispositivi = New System.Windows.Forms.Button()
@@ -1821,7 +1821,7 @@ Partial Class Registrazione
         Me.Griglia.Cell_ForeColor = System.Drawing.Color.Empty
         Me.Griglia.Cell_Highlight = True
         Me.Griglia.Cell_HighlightDisableOnLostfocus = False
-        Me.Griglia.Cell_Type = CType(13, GARVAREN.ipsGriglia.CellTypeConstants)
+        Me.Griglia.Cell_Type = CType(13, GARVAREN.milaBex.CellTypeConstants)
         Me.Griglia.Col = 1
         Me.Griglia.Col2 = 1
         Me.Griglia.Column_AutoSaveWidth = True

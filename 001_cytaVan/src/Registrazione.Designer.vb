@@ -48,7 +48,7 @@ Partial Class Registrazione
     Friend WithEvents Panel12 As Windows.Forms.Panel
     Friend WithEvents textNomeUtente As GARVAREN.garvarenTextBOX
     Friend WithEvents textUsername As Windows.Forms.Label
-    Friend WithEvents Griglia As GARVAREN.garvarenGriglia
+    Friend WithEvents Griglia As GARVAREN.milaBex
     Friend WithEvents Griglia_Sheet1 As FarPoint.Win.Spread.SheetView
     Friend WithEvents panelNuovoDispositivo As Windows.Forms.Panel
     Friend WithEvents panelNomeRivenditore As Windows.Forms.Panel

@@ -12,13 +12,13 @@ Partial Class backstageView_info
     Friend WithEvents BackstageViewClientControl1 As DevExpress.XtraBars.Ribbon.BackstageViewClientControl
     Friend WithEvents Label1 As Label
     Friend WithEvents bvtConfig As DevExpress.XtraBars.Ribbon.BackstageViewTabItem
-    Friend WithEvents Griglia As GARVAREN.garvarenGriglia
+    Friend WithEvents Griglia As GARVAREN.milaBex
     Friend WithEvents Griglia_Sheet1 As FarPoint.Win.Spread.SheetView
     Friend WithEvents btnSaveConfig As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents Griglia_Toolbar As oblaVex.oblaVex
     Friend WithEvents BackstageViewClientControl2 As DevExpress.XtraBars.Ribbon.BackstageViewClientControl
     Friend WithEvents OblaVex1 As oblaVex.oblaVex
-    Friend WithEvents GrigliaA As GARVAREN.garvarenGriglia
+    Friend WithEvents GrigliaA As GARVAREN.milaBex
     Friend WithEvents SheetView2 As FarPoint.Win.Spread.SheetView
     Friend WithEvents btnRegistraAllarmi As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents Label3 As Label
@@ -103,7 +103,7 @@ Partial Class backstageView_info
     Friend WithEvents PanelControl14 As DevExpress.XtraEditors.PanelControl
     Friend WithEvents btnCloud_CancellaRegistrazione As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents bsvExport As DevExpress.XtraBars.Ribbon.BackstageViewClientControl
-    Friend WithEvents GrigliaValori As GARVAREN.garvarenGriglia
+    Friend WithEvents GrigliaValori As GARVAREN.milaBex
     Friend WithEvents SheetView3 As FarPoint.Win.Spread.SheetView
     Friend WithEvents Label29 As Label
     Friend WithEvents PanelControl16 As DevExpress.XtraEditors.PanelControl
@@ -112,9 +112,9 @@ Partial Class backstageView_info
     Friend WithEvents SimpleButton6 As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents Label16 As Label
     Friend WithEvents bvtExport As DevExpress.XtraBars.Ribbon.BackstageViewTabItem
-    Friend WithEvents GrigliaCampi As GARVAREN.garvarenGriglia
+    Friend WithEvents GrigliaCampi As GARVAREN.milaBex
     Friend WithEvents SheetView4 As FarPoint.Win.Spread.SheetView
-    Friend WithEvents GrigliaSeparatori As GARVAREN.garvarenGriglia
+    Friend WithEvents GrigliaSeparatori As GARVAREN.milaBex
     Friend WithEvents SheetView5 As FarPoint.Win.Spread.SheetView
     Friend WithEvents PanelControl17 As DevExpress.XtraEditors.PanelControl
     Friend WithEvents lblSelezionaTracciato As Label

@@ -370,7 +370,7 @@ Module base
     Private EnhancedInterfaceRenderer1 As New FarPoint.Win.Spread.EnhancedInterfaceRenderer
     Private DefaultScrollBarRenderer2 As New FarPoint.Win.Spread.DefaultScrollBarRenderer
     Private DefaultScrollBarRenderer3 As New FarPoint.Win.Spread.DefaultScrollBarRenderer
-    Private GrigliaBase = New GARVAREN.ipsGriglia
+    Private GrigliaBase = New GARVAREN.milaBex
     Private SheetView1 = New FarPoint.Win.Spread.SheetView
 
     Public _DebugMode As Boolean = False
@@ -425,7 +425,7 @@ Module base
         GrigliaBase.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         GrigliaBase.Cell_BackColor = System.Drawing.Color.Empty
         GrigliaBase.Cell_ForeColor = System.Drawing.Color.Empty
-        GrigliaBase.Cell_Type = GARVAREN.ipsGriglia.CellTypeConstants.CellTypeEdit
+        GrigliaBase.Cell_Type = GARVAREN.milaBex.CellTypeConstants.CellTypeEdit
         GrigliaBase.Col = 1
         GrigliaBase.Col2 = 1
         GrigliaBase.Column_AutoSaveWidth = False

@@ -333,7 +333,7 @@ escid:
         Return r
     End Function
 
-    Private Function _presenze_importTXT(OggettoGriglia As garvarenGriglia, FileName As String) As RispostaFunzioni
+    Private Function _presenze_importTXT(OggettoGriglia As GARVAREN.milaBex, FileName As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True
@@ -396,7 +396,7 @@ escid:
         Return r
     End Function
 
-    Private Function _presenze_importTXT2(OggettoGriglia As garvarenGriglia, FileName As String) As RispostaFunzioni
+    Private Function _presenze_importTXT2(OggettoGriglia As GARVAREN.milaBex, FileName As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True
@@ -482,7 +482,7 @@ escid:
         Return r
     End Function
 
-    Private Function _presenze_importTXT3(OggettoGriglia As garvarenGriglia, FileName As String) As RispostaFunzioni
+    Private Function _presenze_importTXT3(OggettoGriglia As GARVAREN.milaBex, FileName As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True

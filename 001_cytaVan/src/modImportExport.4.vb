@@ -1,14 +1,14 @@
 Partial Module modImportExport
-    Public Function riepilogo_exportXLS(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function riepilogo_exportXLS(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         ' With no name given, the file goes in the application folder.
         If nomeFILE.Length = 0 Then nomeFILE = System.IO.Path.Combine(Application.StartupPath, "riepilogo_ore.xls")
         riepilogo_exportXLS = _exportXLS(OggettoGriglia, nomeFILE)
     End Function
-    Public Function riepilogo_exportXML(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function riepilogo_exportXML(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         If nomeFILE.Length = 0 Then nomeFILE = System.IO.Path.Combine(Application.StartupPath, "riepilogo_ore.xml")
         riepilogo_exportXML = _exportXML(OggettoGriglia, nomeFILE)
     End Function
-    Public Function riepilogo_exportTXT(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function riepilogo_exportTXT(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         If nomeFILE.Length = 0 Then nomeFILE = System.IO.Path.Combine(Application.StartupPath, "riepilogo_ore.csv")
         ' The CSV is built from Riepilogo, not from the grid passed in.
         riepilogo_exportTXT = _riepilogo_exportTXT(nomeFILE)
@@ -344,21 +344,21 @@ Partial Module modImportExport
 
         End Try
     End Function
-    Public Function utenti_exportTXT(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function utenti_exportTXT(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         If nomeFILE.Length = 0 Then nomeFILE = System.IO.Path.Combine(Application.StartupPath, "utenti.csv")
 
         utenti_exportTXT = _utenti_exportTXT(nomeFILE)
     End Function
-    Public Function utenti_exportXML(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function utenti_exportXML(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         If nomeFILE.Length = 0 Then nomeFILE = System.IO.Path.Combine(Application.StartupPath, "utenti.xml")
         utenti_exportXML = _exportXML(OggettoGriglia, nomeFILE)
     End Function
-    Public Function utenti_exportXLS(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function utenti_exportXLS(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         If nomeFILE.Length = 0 Then nomeFILE = System.IO.Path.Combine(Application.StartupPath, "utenti.xls")
         utenti_exportXLS = _exportXLS(OggettoGriglia, nomeFILE)
     End Function
 
-    Public Function utenti_importTXT(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function utenti_importTXT(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         utenti_importTXT = New base.RispostaFunzioni
         utenti_importTXT.Errore = False
         utenti_importTXT.Esito = True
@@ -370,7 +370,7 @@ Partial Module modImportExport
             _utenti_CaricaGriglia(OggettoGriglia)
         End If
     End Function
-    Public Function utenti_importXML(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function utenti_importXML(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         utenti_importXML = New base.RispostaFunzioni
         utenti_importXML.Errore = False
         utenti_importXML.Esito = True
@@ -381,7 +381,7 @@ Partial Module modImportExport
             _utenti_CaricaGriglia(OggettoGriglia)
         End If
     End Function
-    Public Function utenti_importXLS(ByVal OggettoGriglia As GARVAREN.ipsGriglia, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
+    Public Function utenti_importXLS(ByVal OggettoGriglia As GARVAREN.milaBex, Optional ByVal nomeFILE As String = "") As base.RispostaFunzioni
         utenti_importXLS = New base.RispostaFunzioni
         utenti_importXLS.Errore = False
         utenti_importXLS.Esito = True
@@ -393,7 +393,7 @@ Partial Module modImportExport
             _utenti_CaricaGriglia(OggettoGriglia)
         End If
     End Function
-    Public Function utenti_importCLOUD(ByVal OggettoGriglia As GARVAREN.ipsGriglia) As base.RispostaFunzioni
+    Public Function utenti_importCLOUD(ByVal OggettoGriglia As GARVAREN.milaBex) As base.RispostaFunzioni
         utenti_importCLOUD = New base.RispostaFunzioni
         utenti_importCLOUD.Errore = False
         utenti_importCLOUD.Esito = True

@@ -26,7 +26,7 @@ Partial Module modImportExport
 
 #End Region
 
-    Public Function _exportXML(ByVal OggettoGriglia As ipsGriglia, ByVal Filename As String) As RispostaFunzioni
+    Public Function _exportXML(ByVal OggettoGriglia As GARVAREN.milaBex, ByVal Filename As String) As RispostaFunzioni
         ' The status caption is shown and repainted before the work starts. Every path reaches the
         ' reset at the end because there is no early return.
         MenuPrincipale.sbMessaggio.Caption = "Esportazione su file XML"
@@ -141,7 +141,7 @@ Partial Module modImportExport
         Return r
     End Function
 
-    Public Function _exportXMLBat(ByVal OggettoGriglia As ipsGriglia, ByVal Filename As String) As RispostaFunzioni
+    Public Function _exportXMLBat(ByVal OggettoGriglia As GARVAREN.milaBex, ByVal Filename As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True
@@ -211,7 +211,7 @@ Partial Module modImportExport
         Return r
     End Function
 
-    Public Function _exportXLS(ByVal OggettoGriglia As ipsGriglia, ByVal Filename As String) As RispostaFunzioni
+    Public Function _exportXLS(ByVal OggettoGriglia As GARVAREN.milaBex, ByVal Filename As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True
@@ -243,7 +243,7 @@ Partial Module modImportExport
 
     End Function
 
-    Public Function _importXML(ByVal OggettoGriglia As ipsGriglia, ByVal Filename As String) As RispostaFunzioni
+    Public Function _importXML(ByVal OggettoGriglia As GARVAREN.milaBex, ByVal Filename As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True
@@ -330,7 +330,7 @@ Partial Module modImportExport
     ''' <summary>
     ''' Any exception from loading the file is turned into an error result instead of being raised.
     ''' </summary>
-    Public Function _importXLS(ByVal OggettoGriglia As ipsGriglia, ByVal Filename As String) As RispostaFunzioni
+    Public Function _importXLS(ByVal OggettoGriglia As GARVAREN.milaBex, ByVal Filename As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True
@@ -432,7 +432,7 @@ Partial Module modImportExport
     ''' This finds the first sheet in the workbook, closes the connection and passes only the file
     ''' and sheet name on to _Excel_CaricaFoglio.
     ''' </summary>
-    Private Function _Excel_CaricaFile(ByVal OggettoGriglia As ipsGriglia, ByVal NomeFile As String) As RispostaFunzioni
+    Private Function _Excel_CaricaFile(ByVal OggettoGriglia As GARVAREN.milaBex, ByVal NomeFile As String) As RispostaFunzioni
         Dim r As New RispostaFunzioni
         r.Errore = False
         r.Esito = True

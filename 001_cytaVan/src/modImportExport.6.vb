@@ -15,7 +15,7 @@ Partial Module modImportExport
     ''' "Presenze" fills timbrate, "Collaboratori" fills the user list, and "RiepilogoPresenze"
     ''' reads nothing. A missing file returns Errore with a message and touches neither list.
     ''' </summary>
-    Private Function _Excel_CaricaFoglio(OggettoGriglia As garvarenGriglia, NomeFile As String, NomeFoglio As String) As RispostaFunzioni
+    Private Function _Excel_CaricaFoglio(OggettoGriglia As GARVAREN.milaBex, NomeFile As String, NomeFoglio As String) As RispostaFunzioni
         Dim Risposta As RispostaFunzioni
         Risposta = New RispostaFunzioni
         Risposta.Errore = False
@@ -254,7 +254,7 @@ Partial Module modImportExport
     ''' its CardID, puts unknown cards on a shared sheet, drops sheets with no data, autofits
     ''' columns and saves to NomeFile.
     ''' </summary>
-    Private Function _Excel_ScriviFoglio_New(OggettoGriglia As garvarenGriglia, NomeFile As String) As RispostaFunzioni
+    Private Function _Excel_ScriviFoglio_New(OggettoGriglia As GARVAREN.milaBex, NomeFile As String) As RispostaFunzioni
         Dim Risposta As RispostaFunzioni
 
         Try

@@ -15,7 +15,7 @@ Partial Module modImportExport
   ''' Errore, Esito and Messaggio. The grid's Name picks both the sheet layout and the data source,
   ''' so it must be one of the three names below.
   ''' </summary>
-  Private Function _Excel_ScriviFoglio(ByVal OggettoGriglia As GARVAREN.garvarenGriglia, ByVal NomeFile As String) As RispostaFunzioni
+  Private Function _Excel_ScriviFoglio(ByVal OggettoGriglia As GARVAREN.milaBex, ByVal NomeFile As String) As RispostaFunzioni
 
     Dim Risposta As New RispostaFunzioni
     Risposta.Errore = False

@@ -20,7 +20,7 @@ Partial Module modImportExport
     ''' <param name="nomeFILE">se valorizzato crea un file con tale nome include il percorso</param>
     ''' <returns>rispostaFunzione</returns>
     ''' <remarks></remarks>
-    Public Function presenze_exportTXT(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_exportTXT(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
 
         _ret.Errore = False
@@ -39,7 +39,7 @@ Partial Module modImportExport
         Return _ret
     End Function
 
-    Public Function presenze_exportTXT2(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_exportTXT2(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
 
         _ret.Errore = False
@@ -56,7 +56,7 @@ Partial Module modImportExport
     End Function
 
 
-    Public Function presenze_exportTXTBat(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_exportTXTBat(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
 
         _ret.Errore = False
@@ -79,7 +79,7 @@ Partial Module modImportExport
     ''' <param name="nomeFILE">se valorizzato crea un file con tale nome include il percorso</param>
     ''' <returns>rispostaFunzione</returns>
     ''' <remarks></remarks>
-    Public Function presenze_exportXML(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_exportXML(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
 
         _ret.Errore = False
@@ -94,7 +94,7 @@ Partial Module modImportExport
         Return _ret
     End Function
 
-    Public Function presenze_exportXMLBat(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_exportXMLBat(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
 
         _ret.Errore = False
@@ -115,7 +115,7 @@ Partial Module modImportExport
     ''' <param name="nomeFILE">se valorizzato crea un file con tale nome include il percorso</param>
     ''' <returns>rispostaFunzione</returns>
     ''' <remarks></remarks>
-    Public Function presenze_exportXLS(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_exportXLS(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
 
         _ret.Errore = False
@@ -148,7 +148,7 @@ Partial Module modImportExport
     ''' <param name="nomeFILE">se valorizzato importa il file con tale nome include il percorso</param>
     ''' <returns>rispostaFunzione</returns>
     ''' <remarks></remarks>
-    Public Function presenze_importTXT(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_importTXT(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
         _ret.Errore = False
         _ret.Esito = True
@@ -170,7 +170,7 @@ Partial Module modImportExport
     End Function
 
 
-    Public Function presenze_importTXT2(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_importTXT2(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
         _ret.Errore = False
         _ret.Esito = True
@@ -191,7 +191,7 @@ Partial Module modImportExport
         Return _ret
     End Function
 
-    Public Function presenze_importTXT3(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_importTXT3(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
         _ret.Errore = False
         _ret.Esito = True
@@ -218,7 +218,7 @@ Partial Module modImportExport
     ''' <param name="nomeFILE">se valorizzato importa il file con tale nome include il percorso</param>
     ''' <returns>rispostaFunzione</returns>
     ''' <remarks></remarks>
-    Public Function presenze_importXML(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_importXML(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
         _ret.Errore = False
         _ret.Esito = True
@@ -244,7 +244,7 @@ Partial Module modImportExport
     ''' <param name="nomeFILE">se valorizzato importa il file con tale nome include il percorso</param>
     ''' <returns>rispostaFunzione</returns>
     ''' <remarks></remarks>
-    Public Function presenze_importXLS(OggettoGriglia As ipsGriglia, Optional nomeFILE As String = "") As RispostaFunzioni
+    Public Function presenze_importXLS(OggettoGriglia As GARVAREN.milaBex, Optional nomeFILE As String = "") As RispostaFunzioni
         Dim _ret As New RispostaFunzioni
         _ret.Errore = False
         _ret.Esito = True

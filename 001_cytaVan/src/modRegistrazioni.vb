@@ -414,13 +414,13 @@ Module modRegistrazioni
 
     End Sub
 
-    Public Sub _presenze_CaricaElenco(OggettoGriglia As GARVAREN.ipsGriglia)
+    Public Sub _presenze_CaricaElenco(OggettoGriglia As GARVAREN.milaBex)
 
         _presenze_CaricaGriglia(OggettoGriglia)
 
     End Sub
 
-    Public Sub _presenze_ConfiguraGriglia(OggettoGriglia As GARVAREN.ipsGriglia)
+    Public Sub _presenze_ConfiguraGriglia(OggettoGriglia As GARVAREN.milaBex)
 
         Try
             OggettoGriglia.MaxCols = Griglia_PresenzeCols
@@ -454,7 +454,7 @@ Module modRegistrazioni
 
     End Sub
 
-    Public Sub _presenze_CaricaGriglia(OggettoGriglia As GARVAREN.ipsGriglia)
+    Public Sub _presenze_CaricaGriglia(OggettoGriglia As GARVAREN.milaBex)
 
         Dim unaTimbrata As ipsTimbrate
         Dim i As Integer = 0

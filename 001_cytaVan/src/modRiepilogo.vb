@@ -1,7 +1,7 @@
 Module modRiepilogo
 
     Public Const Griglia_RiepilogoCols As Integer = 6
-    Public Sub _riepilogo_CaricaGriglia(ByVal OggettoGriglia As GARVAREN.garvarenGriglia)
+    Public Sub _riepilogo_CaricaGriglia(ByVal OggettoGriglia As GARVAREN.milaBex)
 
         ' Dropping to zero rows first clears the previous contents before resizing to the new
         ' count.
@@ -101,7 +101,7 @@ Module modRiepilogo
         End Try
     End Sub
 
-    Public Sub _riepilogo_ConfiguraGriglia(ByVal OggettoGriglia As GARVAREN.garvarenGriglia)
+    Public Sub _riepilogo_ConfiguraGriglia(ByVal OggettoGriglia As GARVAREN.milaBex)
 
         Try
 

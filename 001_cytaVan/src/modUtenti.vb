@@ -92,7 +92,7 @@ Module modUtenti
         End Try
     End Sub
 
-    Sub _utenti_ConfiguraGriglia(ByVal OggettoGriglia As GARVAREN.ipsGriglia)
+    Sub _utenti_ConfiguraGriglia(ByVal OggettoGriglia As GARVAREN.milaBex)
         Try
             ' These arrays must be filled before _utenti_CaricaGriglia runs, because it indexes
             ' into them. Their order must match the stored values.
@@ -130,7 +130,7 @@ Module modUtenti
 
         End Try
     End Sub
-    Sub _utenti_CaricaGriglia(ByVal OggettoGriglia As GARVAREN.ipsGriglia)
+    Sub _utenti_CaricaGriglia(ByVal OggettoGriglia As GARVAREN.milaBex)
         Try
             OggettoGriglia.MaxRows = 0
             ' Ten blank rows are added after the users. NumeroUtenti is taken from DataRowCnt, so
@@ -193,7 +193,7 @@ Module modUtenti
         MenuPrincipale.ProgressBar_Visible = False
     End Sub
 
-    Sub _Utenti_CaricaElenco(ByVal OggettoGriglia As GARVAREN.ipsGriglia)
+    Sub _Utenti_CaricaElenco(ByVal OggettoGriglia As GARVAREN.milaBex)
         _utenti_CaricaGriglia(OggettoGriglia)
     End Sub
     ''' <summary>
