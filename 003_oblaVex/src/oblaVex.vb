@@ -1882,7 +1882,7 @@ Public Class oblaVex
                     _griglia.row_AutoSaveheight = False
                 End If
             Catch ex As Exception
-                _griglia.Column_AutoSaveWidth = False
+                _griglia.row_AutoSaveheight = False
             End Try
         End If
     End Sub
