@@ -165,8 +165,8 @@ Namespace FarPoint.Win.Spread
             Sincronizza(True)
         End Sub
 
-        Private Sub _foglio_Cambiato(ByVal sender As SheetView, ByVal Struttura As Boolean) Handles _foglio.Cambiato
-            Sincronizza(Struttura)
+        Private Sub _foglio_Cambiato(ByVal sender As SheetView, ByVal Livello As Integer) Handles _foglio.Cambiato
+            Sincronizza(Livello > 0, Livello > 1)
         End Sub
 
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
@@ -184,32 +184,51 @@ Namespace FarPoint.Win.Spread
             Return New DataGridViewTextBoxColumn
         End Function
 
+        ' Kind of view column for a cell type: plain text, button or combo (with its items).
+        Private Shared Function Tipo(ByVal t As CellType.BaseCellType) As String
+            If TypeOf t Is CellType.ButtonCellType Then Return "B"
+            If TypeOf t Is CellType.ComboBoxCellType Then Return "C" & String.Join(vbTab, CType(t, CellType.ComboBoxCellType).Items)
+            Return "T"
+        End Function
+
         ' Brings the view in step with the active sheet.
-        Private Sub Sincronizza(ByVal Struttura As Boolean)
+        Private Sub Sincronizza(ByVal Struttura As Boolean, Optional ByVal Righe As Boolean = True)
             If _foglio Is Nothing OrElse _inSincronia Then Return
             _inSincronia = True
             Try
                 If Struttura Then
-                    _vista.RowCount = 0
-                    _vista.Columns.Clear()
+                    Dim ricrea As Boolean = (_vista.Columns.Count <> _foglio.ColumnCount)
+                    For c As Integer = 0 To Math.Min(_vista.Columns.Count, _foglio.ColumnCount) - 1
+                        If CStr(_vista.Columns(c).Tag) <> Tipo(_foglio.Columns(c).CellType) Then ricrea = True
+                    Next
+                    If ricrea Then
+                        _vista.RowCount = 0
+                        _vista.Columns.Clear()
+                        For c As Integer = 0 To _foglio.ColumnCount - 1
+                            Dim dc = Colonna(_foglio.Columns(c).CellType)
+                            dc.Tag = Tipo(_foglio.Columns(c).CellType)
+                            dc.SortMode = DataGridViewColumnSortMode.NotSortable
+                            _vista.Columns.Add(dc)
+                        Next
+                    End If
                     For c As Integer = 0 To _foglio.ColumnCount - 1
                         Dim col = _foglio.Columns(c)
-                        Dim dc = Colonna(col.CellType)
+                        Dim dc = _vista.Columns(c)
                         dc.HeaderText = col.Label
                         dc.Width = Math.Max(2, CInt(col.Width * _zoom))
                         dc.Visible = col.Visible
                         dc.ReadOnly = col.Locked
-                        dc.SortMode = DataGridViewColumnSortMode.NotSortable
-                        _vista.Columns.Add(dc)
                     Next
                     If _vista.Columns.Count > 0 Then
                         _vista.RowTemplate.Height = Math.Max(2, CInt(20 * _zoom))
-                        _vista.RowCount = _foglio.RowCount
-                        For r As Integer = 0 To _foglio.RowCount - 1
-                            Dim riga = _foglio.Rows(r)
-                            If Not riga.Visible Then _vista.Rows(r).Visible = False
-                            If riga.Height <> 20 OrElse _zoom <> 1 Then _vista.Rows(r).Height = Math.Max(2, CInt(riga.Height * _zoom))
-                        Next
+                        If ricrea OrElse Righe OrElse _vista.RowCount <> _foglio.RowCount Then
+                            _vista.RowCount = 0
+                            _vista.RowCount = _foglio.RowCount
+                            For r As Integer = 0 To _foglio.RowCount - 1
+                                Dim riga = _foglio.Rows(r)
+                                If Not riga.Visible OrElse riga.Height <> 20 OrElse _zoom <> 1 Then AggiornaRiga(r)
+                            Next
+                        End If
                     End If
                 End If
                 Dim ar = _foglio.ActiveRowIndex, ac = _foglio.ActiveColumnIndex
@@ -222,6 +241,24 @@ Namespace FarPoint.Win.Spread
                 _vista.Invalidate()
             Catch ex As InvalidOperationException
                 ' the view is busy (e.g. editing): it catches up on the next change
+            Finally
+                _inSincronia = False
+            End Try
+        End Sub
+
+        Private Sub AggiornaRiga(ByVal r As Integer)
+            Dim riga = _foglio.Rows(r)
+            If Not riga.Visible AndAlso _vista.CurrentCell IsNot Nothing AndAlso _vista.CurrentCell.RowIndex = r Then _vista.CurrentCell = Nothing
+            _vista.Rows(r).Visible = riga.Visible
+            _vista.Rows(r).Height = Math.Max(2, CInt(riga.Height * _zoom))
+        End Sub
+
+        Private Sub _foglio_RigaCambiata(ByVal sender As SheetView, ByVal r As Integer) Handles _foglio.RigaCambiata
+            If _inSincronia OrElse r >= _vista.RowCount OrElse _vista.Columns.Count = 0 Then Return
+            _inSincronia = True
+            Try
+                AggiornaRiga(r)
+            Catch ex As InvalidOperationException
             Finally
                 _inSincronia = False
             End Try

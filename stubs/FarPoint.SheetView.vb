@@ -11,8 +11,8 @@ End Namespace
 Namespace FarPoint.Win.Spread
 
     Public Class SheetView
-        ' Raised on any change of the sheet; FpSpread redraws (Struttura = True: columns/rows changed).
-        Friend Event Cambiato(ByVal sender As SheetView, ByVal Struttura As Boolean)
+        ' Raised on any change of the sheet; FpSpread redraws (Livello 0 values, 1 columns, 2 rows and columns).
+        Friend Event Cambiato(ByVal sender As SheetView, ByVal Livello As Integer)
 
         Private _righe As New List(Of Dictionary(Of Integer, Cell))
         Private _colonne As New List(Of Column)
@@ -115,7 +115,18 @@ Namespace FarPoint.Win.Spread
         End Function
 
         Friend Sub Notifica(Optional ByVal Struttura As Boolean = False)
-            RaiseEvent Cambiato(Me, Struttura)
+            RaiseEvent Cambiato(Me, If(Struttura, 2, 0))
+        End Sub
+
+        Friend Sub NotificaColonne()
+            RaiseEvent Cambiato(Me, 1)
+        End Sub
+
+        ' Visibility or height of one row changed.
+        Friend Event RigaCambiata(ByVal sender As SheetView, ByVal r As Integer)
+        Friend Sub NotificaRiga(ByVal rg As Row)
+            Dim r As Integer = _righeInfo.IndexOf(rg)
+            If r >= 0 Then RaiseEvent RigaCambiata(Me, r)
         End Sub
 
         Public Sub AddRows(ByVal row As Integer, ByVal count As Integer)
@@ -234,7 +245,7 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(value As CellType.BaseCellType)
                 _cellType = value
-                _foglio.Notifica(True)
+                _foglio.Notifica()
             End Set
         End Property
 
@@ -292,7 +303,7 @@ Namespace FarPoint.Win.Spread
                 Return _label
             End Get
             Set(value As String)
-                _label = value : _foglio.Notifica(True)
+                _label = value : _foglio.NotificaColonne()
             End Set
         End Property
         Public Property Width As Single
@@ -300,7 +311,7 @@ Namespace FarPoint.Win.Spread
                 Return _width
             End Get
             Set(value As Single)
-                _width = value : _foglio.Notifica(True)
+                _width = value : _foglio.NotificaColonne()
             End Set
         End Property
         Public Property Visible As Boolean
@@ -308,7 +319,7 @@ Namespace FarPoint.Win.Spread
                 Return _visible
             End Get
             Set(value As Boolean)
-                _visible = value : _foglio.Notifica(True)
+                _visible = value : _foglio.NotificaColonne()
             End Set
         End Property
         Public Property CellType As CellType.BaseCellType
@@ -316,7 +327,7 @@ Namespace FarPoint.Win.Spread
                 Return _cellType
             End Get
             Set(value As CellType.BaseCellType)
-                _cellType = value : _foglio.Notifica(True)
+                _cellType = value : _foglio.NotificaColonne()
             End Set
         End Property
         Public Property Locked As Boolean
@@ -324,7 +335,7 @@ Namespace FarPoint.Win.Spread
                 Return _locked
             End Get
             Set(value As Boolean)
-                _locked = value : _foglio.Notifica(True)
+                _locked = value : _foglio.NotificaColonne()
             End Set
         End Property
         Public Property BackColor As Color = Color.Empty
@@ -363,7 +374,7 @@ Namespace FarPoint.Win.Spread
                 Return _visible
             End Get
             Set(value As Boolean)
-                _visible = value : _foglio.Notifica(True)
+                _visible = value : _foglio.NotificaRiga(Me)
             End Set
         End Property
         Public Property Height As Single
@@ -371,7 +382,7 @@ Namespace FarPoint.Win.Spread
                 Return _height
             End Get
             Set(value As Single)
-                _height = value : _foglio.Notifica(True)
+                _height = value : _foglio.NotificaRiga(Me)
             End Set
         End Property
         Public Property BackColor As Color = Color.Empty

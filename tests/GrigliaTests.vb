@@ -99,7 +99,7 @@ Public Class GrigliaTests
                                    Dim sp = Application.OpenForms.OfType(Of SearchPanel).FirstOrDefault
                                    If sp Is Nothing Then Exit Sub
                                    t.Stop()
-                                   sp.Controls.Find("GarvarenTextBOX1", True)(0).Text = "c"
+                                   CType(sp.Controls.Find("GarvarenTextBOX1", True)(0), Object).Text = "c"
                                    sp.btnCerca.PerformClick()
                                    sp.Close()
                                End Sub
@@ -124,7 +124,7 @@ Public Class GrigliaTests
             frm.Show()
             Using sp = Pannello(g)
                 CType(sp.Controls.Find("cmbColonne", True)(0), Object).SelectedIndex = 0
-                sp.Controls.Find("GarvarenTextBOX1", True)(0).Text = "B"
+                CType(sp.Controls.Find("GarvarenTextBOX1", True)(0), Object).Text = "B"
                 sp.btnCerca.PerformClick()
                 Assert.Equal("1,2", g.Search_FoundAtRow & "," & g.Search_FoundAtCol)
                 Assert.Equal("Prossimo", sp.btnCerca.Text)
@@ -150,7 +150,7 @@ Public Class GrigliaTests
             Using sp = Pannello(g)
                 CType(sp.Controls.Find("cmbColonne", True)(0), Object).SelectedIndex = 2
                 CType(sp.Controls.Find("flag_CaseSensitive", True)(0), CheckBox).Checked = True
-                sp.Controls.Find("GarvarenTextBOX1", True)(0).Text = "C"
+                CType(sp.Controls.Find("GarvarenTextBOX1", True)(0), Object).Text = "C"
                 sp.btnCerca.PerformClick()
                 Assert.Equal("3,2", g.ActiveRow & "," & g.ActiveCol)
                 sp.btnCerca.PerformClick()
