@@ -106,6 +106,21 @@ Namespace FarPoint.Win.Spread.CellType
         Inherits BaseCellType
         Public Property Items As String() = New String() {}
         Public Property Editable As Boolean
+        ' True: the cell value is the index of the chosen item, False: the item text.
+        Public Property ValoreComeIndice As Boolean
+
+        Friend Overrides Function Formatta(ByVal valore As Object) As String
+            If ValoreComeIndice AndAlso valore IsNot Nothing AndAlso TypeOf valore Is Integer Then
+                Dim i = CInt(valore)
+                If i >= 0 AndAlso i < Items.Length Then Return Items(i)
+            End If
+            Return MyBase.Formatta(valore)
+        End Function
+
+        Friend Overrides Function Interpreta(ByVal testo As String) As Object
+            If ValoreComeIndice AndAlso Array.IndexOf(Items, testo) >= 0 Then Return Array.IndexOf(Items, testo)
+            Return testo
+        End Function
     End Class
 
     Public Class ButtonCellType

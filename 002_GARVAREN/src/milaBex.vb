@@ -137,7 +137,7 @@ Public Class milaBex
 #Region "Celle"
 
     Public Sub SetText(ByVal col As Integer, ByVal row As Integer, ByVal value As Object)
-        If col < 1 Or row < 1 Then Exit Sub
+        If col < 1 Or row < 1 Or col > MaxCols Or row > MaxRows Then Exit Sub
         ActiveSheet.Cells(row - 1, col - 1).Text = If(IsNothing(value), "", value.ToString)
     End Sub
 
@@ -147,7 +147,7 @@ Public Class milaBex
     End Function
 
     Public Sub SetValue(ByVal col As Integer, ByVal row As Integer, ByVal value As Object)
-        If col < 1 Or row < 1 Then Exit Sub
+        If col < 1 Or row < 1 Or col > MaxCols Or row > MaxRows Then Exit Sub
         ActiveSheet.Cells(row - 1, col - 1).Value = value
     End Sub
 
@@ -336,8 +336,10 @@ Public Class milaBex
     ''' <summary>
     ''' Elenco (voci separate da tabulazione) della combo. Senza argomenti vale per il blocco
     ''' corrente, se già a combo; con la colonna (e riga -1 o omessa) rende a combo tutta la colonna.
+    ''' ValoreIndice 1: il valore della cella (GetValue) è l'indice della voce, 0: il suo testo
+    ''' (la colonna 9 "Tipo utente" di Collaboratori è letta con GetValue come numero).
     ''' </summary>
-    Public Property TypeComboBoxList(Optional ByVal col As Integer = 0, Optional ByVal row As Integer = -1, Optional ByVal SelezioneIniziale As Integer = 0, Optional ByVal Modificabile As Boolean = False) As String
+    Public Property TypeComboBoxList(Optional ByVal col As Integer = 0, Optional ByVal row As Integer = -1, Optional ByVal ValoreIndice As Integer = 0, Optional ByVal Modificabile As Boolean = False) As String
         Get
             If col > 0 Then
                 Dim t = TryCast(If(row > 0, ActiveSheet.Cells(row - 1, col - 1).CellType, ActiveSheet.Columns(col - 1).CellType), FarPoint.Win.Spread.CellType.ComboBoxCellType)
@@ -348,7 +350,7 @@ Public Class milaBex
         Set(value As String)
             Dim voci As String() = If(IsNothing(value), New String() {}, value.Split(New Char() {CChar(vbTab)}, StringSplitOptions.RemoveEmptyEntries))
             If col > 0 Then
-                Dim t As New FarPoint.Win.Spread.CellType.ComboBoxCellType With {.Items = voci, .Editable = Modificabile}
+                Dim t As New FarPoint.Win.Spread.CellType.ComboBoxCellType With {.Items = voci, .Editable = Modificabile, .ValoreComeIndice = (ValoreIndice = 1)}
                 If row > 0 Then
                     ActiveSheet.Cells(row - 1, col - 1).CellType = t
                 Else
