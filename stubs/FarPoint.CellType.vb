@@ -50,14 +50,12 @@ Namespace FarPoint.Win.Spread.CellType
         Public Property DecimalPlaces As Integer = 2
         Public Property MaximumValue As Double = 99999999999999.0R
         Public Property MinimumValue As Double = -99999999999999.0R
-        Public Property ShowSeparator As Boolean
-        Public Property Separator As String = ""
 
         Friend Overrides Function Formatta(ByVal valore As Object) As String
             If valore Is Nothing OrElse valore.ToString = "" Then Return ""
             Dim d As Double
             If Not Double.TryParse(valore.ToString, d) Then Return valore.ToString
-            Return d.ToString(If(ShowSeparator, "N", "F") & DecimalPlaces)
+            Return d.ToString("F" & DecimalPlaces)
         End Function
 
         Friend Overrides Function Interpreta(ByVal testo As String) As Object
@@ -129,22 +127,6 @@ Namespace FarPoint.Win.Spread.CellType
         Friend Overrides Function Formatta(ByVal valore As Object) As String
             If valore Is Nothing OrElse valore.ToString = "" Then Return Text
             Return valore.ToString
-        End Function
-    End Class
-
-    Public Class CheckBoxCellType
-        Inherits BaseCellType
-        Public Property Caption As String = ""
-        Friend Overrides Function Formatta(ByVal valore As Object) As String
-            If valore Is Nothing OrElse valore.ToString = "" Then Return "0"
-            Return If(CBool(valore), "1", "0")
-        End Function
-        Friend Overrides Function Interpreta(ByVal testo As String) As Object
-            If testo Is Nothing OrElse testo.Trim = "" Then Return False
-            Dim d As Double
-            If Double.TryParse(testo, d) Then Return d <> 0
-            Dim b As Boolean
-            Return Boolean.TryParse(testo, b) AndAlso b
         End Function
     End Class
 

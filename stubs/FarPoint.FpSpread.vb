@@ -16,9 +16,8 @@ Namespace FarPoint.Win.Spread
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Column As Integer
         Public ReadOnly Property ColumnHeader As Boolean
-        Public ReadOnly Property RowHeader As Boolean
-        Public Sub New(ByVal row As Integer, ByVal column As Integer, ByVal columnHeader As Boolean, ByVal rowHeader As Boolean)
-            Me.Row = row : Me.Column = column : Me.ColumnHeader = columnHeader : Me.RowHeader = rowHeader
+        Public Sub New(ByVal row As Integer, ByVal column As Integer, ByVal columnHeader As Boolean)
+            Me.Row = row : Me.Column = column : Me.ColumnHeader = columnHeader
         End Sub
     End Class
 
@@ -38,7 +37,6 @@ Namespace FarPoint.Win.Spread
         Public ReadOnly Property Column As Integer
         Public ReadOnly Property NewRow As Integer
         Public ReadOnly Property NewColumn As Integer
-        Public Property Cancel As Boolean
         Public Sub New(ByVal row As Integer, ByVal column As Integer, ByVal newRow As Integer, ByVal newColumn As Integer)
             Me.Row = row : Me.Column = column : Me.NewRow = newRow : Me.NewColumn = newColumn
         End Sub
@@ -304,7 +302,7 @@ Namespace FarPoint.Win.Spread
         End Sub
 
         Private Sub _vista_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles _vista.CellMouseClick
-            RaiseEvent CellClick(Me, New CellClickEventArgs(e.RowIndex, e.ColumnIndex, e.RowIndex < 0, e.ColumnIndex < 0))
+            RaiseEvent CellClick(Me, New CellClickEventArgs(e.RowIndex, e.ColumnIndex, e.RowIndex < 0))
         End Sub
 
         Private Sub _vista_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles _vista.CellContentClick

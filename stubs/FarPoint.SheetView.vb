@@ -339,7 +339,6 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
         Public Property BackColor As Color = Color.Empty
-        Public Property Resizable As Boolean = True
     End Class
 
     Public Class Columns
@@ -355,11 +354,6 @@ Namespace FarPoint.Win.Spread
         Public Function [Get](ByVal column As Integer) As Column
             Return Item(column)
         End Function
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _foglio.ColumnCount
-            End Get
-        End Property
     End Class
 
     Public Class Row
@@ -402,11 +396,6 @@ Namespace FarPoint.Win.Spread
         Public Function [Get](ByVal row As Integer) As Row
             Return Item(row)
         End Function
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _foglio.RowCount
-            End Get
-        End Property
     End Class
 
     ' Column header, row header and column footer of a sheet: the column-header cells are the column labels.
@@ -415,7 +404,6 @@ Namespace FarPoint.Win.Spread
         Public ReadOnly Property DefaultStyle As New StyleInfo
         Public ReadOnly Property Rows As New HeaderRows
         Public ReadOnly Property Columns As New HeaderColumns
-        Public Property Visible As Boolean = True
         Friend Sub New(ByVal foglio As SheetView, ByVal colonne As Boolean)
             Cells = New Cells(foglio, colonne)
         End Sub

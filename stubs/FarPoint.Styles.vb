@@ -93,9 +93,9 @@ Namespace FarPoint.Win.Spread
     End Class
 
     Public Class FpScrollBarButtonCollection
-        Public ReadOnly Property Nomi As String
+        Private ReadOnly _pulsanti As String
         Public Sub New(ByVal buttons As String)
-            Nomi = buttons
+            _pulsanti = buttons
         End Sub
     End Class
 
