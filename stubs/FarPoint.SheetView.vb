@@ -85,16 +85,19 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
 
+        ' The cell at (r, c); a cell never written is handed out unattached and joins the sheet on
+        ' its first write, so that reading creates no cells.
         Friend Function Cella(ByVal r As Integer, ByVal c As Integer) As Cell
             If r >= RowCount Then RowCount = r + 1
             If c >= ColumnCount Then ColumnCount = c + 1
             Dim cl As Cell = Nothing
-            If Not _righe(r).TryGetValue(c, cl) Then
-                cl = New Cell(Me, r, c)
-                _righe(r)(c) = cl
-            End If
+            If Not _righe(r).TryGetValue(c, cl) Then cl = New Cell(Me, r, c)
             Return cl
         End Function
+
+        Friend Sub Aggancia(ByVal cl As Cell)
+            If cl.Riga < _righe.Count AndAlso Not _righe(cl.Riga).ContainsKey(cl.Colonna) Then _righe(cl.Riga)(cl.Colonna) = cl
+        End Sub
 
         ' The cell if it was ever written, Nothing otherwise (reading does not create cells).
         Friend Function CellaSeEsiste(ByVal r As Integer, ByVal c As Integer) As Cell
@@ -201,14 +204,14 @@ Namespace FarPoint.Win.Spread
     Public Class Cell
         Private ReadOnly _foglio As SheetView
         Friend Riga As Integer
-        Private ReadOnly _colonna As Integer
+        Friend ReadOnly Colonna As Integer
         Private ReadOnly _intestazione As Column    ' set for a column-header cell: its value is the column label
         Private _value As Object
         Private _cellType As CellType.BaseCellType
         Private _locked As Boolean?
 
         Friend Sub New(ByVal foglio As SheetView, ByVal r As Integer, ByVal c As Integer, Optional ByVal intestazione As Column = Nothing)
-            _foglio = foglio : Riga = r : _colonna = c : _intestazione = intestazione
+            _foglio = foglio : Riga = r : Colonna = c : _intestazione = intestazione
         End Sub
 
         Public Property Value As Object
@@ -221,6 +224,7 @@ Namespace FarPoint.Win.Spread
                     _intestazione.Label = If(value Is Nothing, "", value.ToString)
                 Else
                     _value = value
+                    Aggancia()
                     _foglio.Notifica()
                 End If
             End Set
@@ -245,30 +249,70 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(value As CellType.BaseCellType)
                 _cellType = value
+                Aggancia()
                 _foglio.Notifica()
             End Set
         End Property
 
         Friend Function TipoEffettivo() As CellType.BaseCellType
             If _cellType IsNot Nothing OrElse _intestazione IsNot Nothing Then Return _cellType
-            Return _foglio.Colonna(_colonna).CellType
+            Return _foglio.Colonna(Colonna).CellType
         End Function
 
         Public Property Locked As Boolean
             Get
                 If _locked.HasValue Then Return _locked.Value
-                Return _foglio.Colonna(_colonna).Locked
+                Return _foglio.Colonna(Colonna).Locked
             End Get
             Set(value As Boolean)
                 _locked = value
+                Aggancia()
                 _foglio.Notifica()
             End Set
         End Property
 
-        Public Property BackColor As Color = Color.Empty
-        Public Property ForeColor As Color = Color.Empty
+        ' A header cell stands for its column label and never joins the data cells.
+        Private Sub Aggancia()
+            If _intestazione Is Nothing Then _foglio.Aggancia(Me)
+        End Sub
+
+        Private _backColor As Color = Color.Empty
+        Private _foreColor As Color = Color.Empty
+        Private _hAlign As CellHorizontalAlignment
+        Private _vAlign As CellVerticalAlignment
+
+        Public Property BackColor As Color
+            Get
+                Return _backColor
+            End Get
+            Set(value As Color)
+                _backColor = value : Aggancia() : _foglio.Notifica()
+            End Set
+        End Property
+        Public Property ForeColor As Color
+            Get
+                Return _foreColor
+            End Get
+            Set(value As Color)
+                _foreColor = value : Aggancia() : _foglio.Notifica()
+            End Set
+        End Property
         Public Property HorizontalAlignment As CellHorizontalAlignment
+            Get
+                Return _hAlign
+            End Get
+            Set(value As CellHorizontalAlignment)
+                _hAlign = value : Aggancia()
+            End Set
+        End Property
         Public Property VerticalAlignment As CellVerticalAlignment
+            Get
+                Return _vAlign
+            End Get
+            Set(value As CellVerticalAlignment)
+                _vAlign = value : Aggancia()
+            End Set
+        End Property
     End Class
 
     Public Class Cells
