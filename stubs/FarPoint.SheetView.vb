@@ -423,8 +423,24 @@ Namespace FarPoint.Win.Spread
                 _height = value : _foglio.NotificaRiga(Me)
             End Set
         End Property
-        Public Property BackColor As Color = Color.Empty
-        Public Property ForeColor As Color = Color.Empty
+        Private _backColor As Color = Color.Empty
+        Private _foreColor As Color = Color.Empty
+        Public Property BackColor As Color
+            Get
+                Return _backColor
+            End Get
+            Set(value As Color)
+                _backColor = value : _foglio.Notifica()
+            End Set
+        End Property
+        Public Property ForeColor As Color
+            Get
+                Return _foreColor
+            End Get
+            Set(value As Color)
+                _foreColor = value : _foglio.Notifica()
+            End Set
+        End Property
     End Class
 
     Public Class Rows

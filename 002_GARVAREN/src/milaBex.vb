@@ -214,7 +214,6 @@ Public Class milaBex
     Public Sub rowColor(ByVal row As Integer, ByVal BackColor As Color, ByVal ForeColor As Color)
         ActiveSheet.Rows(row - 1).BackColor = BackColor
         ActiveSheet.Rows(row - 1).ForeColor = ForeColor
-        ActiveSheet.Cells(row - 1, 0).Value = ActiveSheet.Cells(row - 1, 0).Value   ' ridisegna
     End Sub
 
 #End Region
