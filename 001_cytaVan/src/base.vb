@@ -348,7 +348,7 @@ Module base
 
     Public PercorsoBuffer As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_reg_ko.txt")
     Public PercorsoLogFolder As String = System.IO.Path.Combine(Application.StartupPath, "log")
-    Public PercorsoLogFile As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_reg_ko.txt")
+    Public PercorsoLogFile As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_log.txt")
     Public ScritturaLogInCorso As Boolean = False
     Public loginRichiesto As Boolean = False
 

@@ -110,7 +110,7 @@ Partial Module modImportExport
                                     tmpformat = tmpformat & "#"
                                 Next
 
-                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.Nome.ToString(tmpformat)
+                                rigaDaScrivere = rigaDaScrivere & Left(classeTimbrata.Nome, tmpformat.Length)
                                 Scrittura = True
                                 daScrivere = True
                             Case "i"
