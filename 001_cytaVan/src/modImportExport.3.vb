@@ -291,9 +291,9 @@ Partial Module modImportExport
                         rigaDaScrivere &= timbrate(numtimbrata).InOut.ToString("0") & " "
                         rigaDaScrivere &= timbrate(numtimbrata).CardID.ToString("0000000000") & " "
                         rigaDaScrivere &= timbrate(numtimbrata).Data.ToString("dd/MM/yyyy") & " "
-                        ' The time comes from Data, not from ora, so Data must carry the time of
-                        ' day.
-                        rigaDaScrivere &= timbrate(numtimbrata).Data.ToString("HH:mm") & " "
+                        ' The time comes from ora, which holds it for punches read from a device
+                        ' and from a file alike (Data holds only the date after a file import).
+                        rigaDaScrivere &= timbrate(numtimbrata).ora.ToString("HH:mm") & " "
                         rigaDaScrivere &= timbrate(numtimbrata).Verifica.ToString("000000")
 
                         swTXT.WriteLine(rigaDaScrivere)

@@ -167,7 +167,7 @@ Partial Module modImportExport
                         ' The device, date, time and card fields each get a trailing space.
                         dispositivo = (timbrate.Item(i).Dispositivo).ToString("0000") & " "
                         data = (timbrate.Item(i).Data).ToString("dd/MM/yyyy") & " "
-                        ora = (timbrate.Item(i).Data).ToString("HH:mm") & " "
+                        ora = (timbrate.Item(i).ora).ToString("HH:mm") & " "
                         CardID = (timbrate.Item(i).CardID).ToString("0000") & " "
                         nome = (timbrate.Item(i).Nome)
                         modalita = (timbrate.Item(i).Verifica).ToString("0")
