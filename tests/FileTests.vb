@@ -1,0 +1,265 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Threading
+Imports System.Xml
+Imports cytaVan
+Imports NPOI.HSSF.UserModel
+
+''' <summary>
+''' File di presenze, collaboratori e riepilogo. I parametri della linea di comando si provano
+''' lanciando il programma con essi, come li lancia un file batch di CreaBatch; i salvataggi e le
+''' aperture della finestra principale premendo i pulsanti della barra, con la finestra del file a
+''' cui risponde la classe Utente (cmDialog_Save / cmDialog_Load). Cultura italiana come il
+''' programma.
+''' </summary>
+Public Class FileTests
+    Implements IDisposable
+
+    ' La cartella di tests.dll e di cytaVan.exe (CodeBase: xunit carica tests.dll da una copia).
+    Private Shared ReadOnly Bin As String = Path.GetDirectoryName(New Uri(GetType(FileTests).Assembly.CodeBase).LocalPath)
+    Private ReadOnly _Cartella As String = Path.Combine(Path.GetTempPath(), "cytaVan_file_" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly _CulturaPrecedente As CultureInfo = Thread.CurrentThread.CurrentCulture
+    Private ReadOnly _FileProgramma As String() = {"_cytaVan.xml", "_cytaVan_Config.xml", "file_reg_ko.txt"}
+
+    ' Tre timbrature nel tracciato CSV del programma: Mario entra e esce, Anna entra soltanto.
+    Private Shared ReadOnly Timbrature As String() = {
+        "0001,1,0000000007,ROSSI MARIO,15/12/2026,08:00:00,000033",
+        "0001,4,0000000007,ROSSI MARIO,15/12/2026,12:30:00,000033",
+        "0002,2,0000000009,VERDI ANNA,15/12/2026,09:15:00,000035"}
+
+    Private Shared ReadOnly Collaboratori As String() = {
+        "000007,ROSSI MARIO,42,1234,0,1,0",
+        "000009,VERDI ANNA,43,,0,1,1"}
+
+    Public Sub New()
+        Directory.CreateDirectory(_Cartella)
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("it-IT")
+        For Each nome In _FileProgramma
+            File.Delete(Path.Combine(Bin, nome))
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each nome In _FileProgramma
+            File.Delete(Path.Combine(Bin, nome))
+        Next
+        Directory.Delete(_Cartella, True)
+        Thread.CurrentThread.CurrentCulture = _CulturaPrecedente
+    End Sub
+
+    Private Function F(ByVal nome As String) As String
+        Return Path.Combine(_Cartella, nome)
+    End Function
+
+    Private Function Scrivi(ByVal nome As String, ByVal righe As String()) As String
+        File.WriteAllLines(F(nome), righe)
+        Return F(nome)
+    End Function
+
+    ''' <summary>Lancia cytaVan.exe con i parametri dati e ne attende la fine.</summary>
+    Private Sub Esegui(ByVal parametri As String)
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Bin, "cytaVan.exe") & """ " & parametri) With {
+            .UseShellExecute = False, .WorkingDirectory = _Cartella}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("LANG") = "it_IT.UTF-8"
+        Using p = Process.Start(psi)
+            Assert.True(p.WaitForExit(120000), "cytaVan.exe " & parametri & " non termina")
+        End Using
+    End Sub
+
+    ''' <summary>Collaboratori e timbrature caricati come li carica l'apertura dei due CSV.</summary>
+    Private Sub CaricaTimbrature()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        ConfigurazioneIniziale()
+        ' Opzione "foglio per operatore": il file XLS lo scrive il foglio di lavoro (quello via OleDb
+        ' chiede un componente di Windows).
+        Programma.Opzioni.opz_XMLFoglioOperatore = 1
+        utenti_importTXT(mp.Collaboratori, Scrivi("u.csv", Collaboratori))
+        presenze_importTXT(mp.Presenze, Scrivi("in.csv", Timbrature))
+    End Sub
+
+    <Fact>
+    Public Sub RigaComando_PresenzeCSV_EntranoEdEsconoUguali()
+        Scrivi("in.csv", Timbrature)
+        Esegui("/pit=" & F("in.csv") & ",/pet=" & F("out.csv"))
+        Assert.Equal(Timbrature, File.ReadAllLines(F("out.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub RigaComando_CollaboratoriCSV_EntranoEdEsconoUguali()
+        Scrivi("u.csv", Collaboratori)
+        Esegui("/uit=" & F("u.csv") & ",/uet=" & F("u2.csv"))
+        Assert.Equal(Collaboratori, File.ReadAllLines(F("u2.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub RigaComando_PresenzeXML_UnaTableRowPerTimbratura()
+        Scrivi("in.csv", Timbrature)
+        Esegui("/pit=" & F("in.csv") & ",/pex=" & F("out.xml"))
+        Dim doc As New XmlDocument
+        doc.Load(F("out.xml"))
+        Dim righe = doc.SelectNodes("/Table/TableRow")
+        Assert.Equal(3, righe.Count)
+        Dim valori = righe(2).ChildNodes.Cast(Of XmlNode).Select(Function(n) n.Name & "=" & n.InnerText)
+        Assert.Equal({"Numero=3", "Dispositivo=0002 ", "Data=15/12/2026 ", "Ora=09:15 ", "Card_ID=0009 ",
+                      "Nome=VERDI ANNA", "Tipo_Rilevazione=Badge", "Ingresso_Uscita=Ingresso 2"}, valori)
+    End Sub
+
+    <Theory>
+    <InlineData("/pei", "0001 1 0000000007 15/12/2026 12:30 000033", 3)>
+    <InlineData("/peb", "0001 4 0000000007 15/12/2026 12:30 000033", 6)>
+    Public Sub RigaComando_PresenzeTestoFisso_PeiSovrascrive_PebAccoda(ByVal parametro As String, ByVal seconda As String, ByVal righe As Integer)
+        Scrivi("in.csv", Timbrature)
+        Esegui("/pit=" & F("in.csv") & "," & parametro & "=" & F("out.txt") & "," & parametro & "=" & F("out.txt"))
+        Dim scritte = File.ReadAllLines(F("out.txt"))
+        Assert.Equal(righe, scritte.Length)
+        Assert.Equal(seconda, scritte(1))
+    End Sub
+
+    <Fact>
+    Public Sub RigaComando_TracciatoPersonalizzato_OgniCampoComeIlSuoSegno()
+        File.WriteAllText(Path.Combine(Bin, "_cytaVan_Config.xml"),
+            "<?xml version=""1.0"" encoding=""UTF-8"" standalone=""yes""?><Tracciati>" &
+            "<Tracciato Codice=""T1"" Nome=""Prova""><Configurazione Formato=""0"" LarghezzaFissa=""0"">" &
+            "dd/MM/yyyy;HH:mm:ss;r;RRR;n;NNN;i;IIIIII;v;VV;p;PPP</Configurazione>" &
+            "<Separatori Campo="";"" Data=""/"" Ora="":"" Decimali="","" Migliaia="".""/>" &
+            "<Valori><Verso Ingresso_01=""E"" Ingresso_02=""E2"" Uscita_01=""U"" Uscita_02=""U2""/>" &
+            "<Timbrata Badge=""3"" Impronta=""1"" Password=""2""/></Valori></Tracciato></Tracciati>")
+        Scrivi("in.csv", Timbrature)
+        Esegui("/pit=" & F("in.csv") & ",/pep=T1|" & F("out.txt"))
+        Assert.Equal({"15/12/2026;08:00:00;1;001;ROSSI MARIO;ROS;7;000007;E;E ;1;001;",
+                      "15/12/2026;12:30:00;1;001;ROSSI MARIO;ROS;7;000007;U;U ;1;001;",
+                      "15/12/2026;09:15:00;2;002;VERDI ANNA;VER;9;000009;E2;E2;3;003;"}, File.ReadAllLines(F("out.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub RigaComando_PresenzeXLS_UnFoglioPerCollaboratore()
+        ' Opz006 = opz_XMLFoglioOperatore 1: il foglio di lavoro (un foglio per collaboratore).
+        File.WriteAllText(Path.Combine(Bin, "_cytaVan.xml"),
+            "<NewDataSet><Opzioni><Opz000>0</Opz000><Opz001>0</Opz001><Opz002>0</Opz002><Opz003>0</Opz003>" &
+            "<Opz004>1</Opz004><Opz005>,</Opz005><Opz006>1</Opz006></Opzioni></NewDataSet>")
+        Scrivi("in.csv", Timbrature)
+        Scrivi("u.csv", Collaboratori)
+        Esegui("/uit=" & F("u.csv") & ",/pit=" & F("in.csv") & ",/pee=" & F("out.xls"))
+        Using fs As New FileStream(F("out.xls"), FileMode.Open, FileAccess.Read)
+            Dim libro As New HSSFWorkbook(fs)
+            Assert.Equal(2, libro.NumberOfSheets)
+            Dim mario = libro.GetSheet("(7) ROSSI MARIO")
+            Assert.Equal("Progressivo", mario.GetRow(0).GetCell(0).StringCellValue)
+            Assert.Equal("12:30:00", mario.GetRow(2).GetCell(3).StringCellValue)
+            Assert.Equal(1, mario.LastRowNum - 1)
+            Assert.Equal("VERDI ANNA", libro.GetSheet("(9) VERDI ANNA").GetRow(1).GetCell(5).StringCellValue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RigaComando_IlLogNonSovrascriveIlBufferKO()
+        ' Le timbrature non inviate al cloud restano in file_reg_ko.txt fino al prossimo invio.
+        Dim buffer = Path.Combine(Bin, "file_reg_ko.txt")
+        Dim attesa = "0001|000001|0000000007|ROSSI MARIO|1|15/12/2026|08:00:00|33"
+        File.WriteAllText(buffer, attesa & Environment.NewLine)
+        Scrivi("in.csv", Timbrature)
+        Esegui("/pit=" & F("in.csv") & ",/pet=" & F("out.csv"))
+        Assert.Equal({attesa}, File.ReadAllLines(buffer))
+    End Sub
+
+    ''' <summary>
+    ''' Fa l'utente davanti alle finestre modali del programma: nella finestra del file scrive il
+    ''' nome del file che gli tocca e preme Salva o Apri; i messaggi li legge e li chiude.
+    ''' (Finestre di Mono: CommonDialog+DialogForm e MessageBox+MessageBoxForm.)
+    ''' </summary>
+    Private Class Utente
+        Implements IDisposable
+        Private WithEvents _Orologio As New System.Windows.Forms.Timer With {.Interval = 100}
+        Private ReadOnly _File As Queue(Of String)
+        Public ReadOnly Messaggi As New List(Of String)
+
+        Public Sub New(ParamArray nomiFile As String())
+            _File = New Queue(Of String)(nomiFile)
+            _Orologio.Start()
+        End Sub
+
+        Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
+            Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Controlli(k)))
+        End Function
+
+        Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
+            For Each finestra In Application.OpenForms.Cast(Of Form).ToList
+                Select Case finestra.GetType.Name
+                    Case "DialogForm"
+                        Dim tutti = Controlli(finestra).ToList
+                        tutti.Last(Function(c) c.GetType Is GetType(ComboBox)).Text = _File.Dequeue
+                        tutti.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                    Case "MessageBoxForm"
+                        Messaggi.Add(CStr(finestra.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(finestra)))
+                        finestra.Close()
+                End Select
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Orologio.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Elenco() As List(Of String)
+        Return timbrate.Select(Function(t) String.Join("|", t.Dispositivo, t.InOut, t.CardID, t.Nome, t.Data, t.ora.TimeOfDay, t.Verifica)).ToList
+    End Function
+
+    <Fact>
+    Public Sub Finestra_PresenzeXML_SalvaERiapre()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        CaricaTimbrature()
+        Dim prima = Elenco()
+        Using u As New Utente(F("p.xml"), F("p.xml"))
+            mp.btnPresenze_SaveXML.PerformClick()
+            timbrate.Clear()
+            mp.btnPresenze_OpenXML.PerformClick()
+            Assert.Equal({"Operazione completata", "Operazione completata"}, u.Messaggi)
+        End Using
+        Assert.Equal(prima, Elenco())
+        Assert.Equal("VERDI ANNA", mp.Presenze.GetText(6, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Finestra_CollaboratoriXML_SalvaERiapre()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        CaricaTimbrature()
+        Using u As New Utente(F("u.xml"), F("u.xml"), F("u2.csv"))
+            mp.btnUser_SaveXML.PerformClick()
+            utenti.Clear()
+            mp.btnUser_OpenXML.PerformClick()
+            mp.btnUser_SaveTXT.PerformClick()
+        End Using
+        Assert.Equal(Collaboratori, File.ReadAllLines(F("u2.csv")))
+        Assert.Equal("VERDI ANNA", mp.Collaboratori.GetText(2, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Finestra_Riepilogo_GiornoDispariIncompleto_SalvatoInCSV_XML_XLS()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        CaricaTimbrature()
+        Programma.Opzioni.opz_CSVChar = ";"
+        ' Aggiorna: ore per persona e giorno dalle coppie di timbrature; Anna ne ha una sola.
+        mp.btnRiepilogo_Aggiona.PerformClick()
+        Assert.Equal({"15/12/2026", "7", "ROSSI MARIO", "4,5", "4,3", ""}, Enumerable.Range(1, 6).Select(Function(c) mp.RiepilogoPresenze.GetText(c, 1)))
+        Assert.Equal("Dati incompleti", mp.RiepilogoPresenze.GetText(6, 2))
+        Assert.Equal(2, Programma.ipsStat.NumeroGiorni)
+        Assert.Equal(1, Programma.ipsStat.NumeroGiorniErrori)
+        Using u As New Utente(F("r.csv"), F("r.xml"), F("r.xls"))
+            mp.btnRiepilogo_SaveCSV.PerformClick()
+            mp.btnRiepilogo_SaveXML.PerformClick()
+            mp.btnRiepilogo_SalveXLS.PerformClick()
+        End Using
+        Assert.Equal({"15/12/2026;0000000007;ROSSI MARIO;4,5;4,3;False", "15/12/2026;0000000009;VERDI ANNA;0;0;True"},
+                     File.ReadAllLines(F("r.csv")))
+        Dim doc As New XmlDocument
+        doc.Load(F("r.xml"))
+        Assert.Equal("4,3", doc.SelectSingleNode("/NewDataSet/RiepilogoPresenze/Ore-60").InnerText)
+        Using fs As New FileStream(F("r.xls"), FileMode.Open, FileAccess.Read)
+            Dim anna = New HSSFWorkbook(fs).GetSheet("(9) VERDI ANNA")
+            Assert.Equal({"15/12/2026", "0009", "VERDI ANNA", "0", "0"}, anna.GetRow(1).Cells.Select(Function(c) c.ToString))
+        End Using
+    End Sub
+
+End Class
