@@ -40,8 +40,9 @@ Public Class FileTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each nome In _FileProgramma
+        For Each nome In _FileProgramma.Concat({"_cytaVan_Presenze.xml", "_cytaVan_Utenti.xml"})
             File.Delete(Path.Combine(Bin, nome))
+            File.Delete(Path.Combine(Application.StartupPath, nome))
         Next
         Directory.Delete(_Cartella, True)
         Thread.CurrentThread.CurrentCulture = _CulturaPrecedente
@@ -70,6 +71,7 @@ Public Class FileTests
     ''' <summary>Collaboratori e timbrature caricati come li carica l'apertura dei due CSV.</summary>
     Private Sub CaricaTimbrature()
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        RegistrazioneAzienda.listaDispositivi = New List(Of ipsDevice)
         ConfigurazioneIniziale()
         ' Opzione "foglio per operatore": il file XLS lo scrive il foglio di lavoro (quello via OleDb
         ' chiede un componente di Windows).
@@ -179,10 +181,6 @@ Public Class FileTests
             _Orologio.Start()
         End Sub
 
-        Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
-            Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Controlli(k)))
-        End Function
-
         Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
             For Each finestra In Application.OpenForms.Cast(Of Form).ToList
                 Select Case finestra.GetType.Name
@@ -260,6 +258,69 @@ Public Class FileTests
             Dim anna = New HSSFWorkbook(fs).GetSheet("(9) VERDI ANNA")
             Assert.Equal({"15/12/2026", "0009", "VERDI ANNA", "0", "0"}, anna.GetRow(1).Cells.Select(Function(c) c.ToString))
         End Using
+    End Sub
+
+    Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Controlli(k)))
+    End Function
+
+    ''' <summary>Clic sul pulsante "+" di una cella della griglia (colonna e riga da 1).</summary>
+    Private Shared Sub Premi(ByVal g As GARVAREN.milaBex, ByVal col As Integer, ByVal row As Integer)
+        Dim vista = Controlli(g).OfType(Of DataGridView).First
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(vista, {New DataGridViewCellEventArgs(col - 1, row - 1)})
+    End Sub
+
+    ''' <summary>La voce di menu della barra con quel testo, ovunque stia.</summary>
+    Private Shared Function Voce(ByVal finestra As Form, ByVal testo As String) As ToolStripItem
+        Dim tutte As Func(Of ToolStripItemCollection, IEnumerable(Of ToolStripItem)) = Nothing
+        tutte = Function(c) c.Cast(Of ToolStripItem).SelectMany(Function(v) {v}.Concat(If(TypeOf v Is ToolStripDropDownItem, tutte(DirectCast(v, ToolStripDropDownItem).DropDownItems), {})))
+        Return Controlli(finestra).OfType(Of ToolStrip).SelectMany(Function(b) tutte(b.Items)).First(Function(v) v.Text = testo)
+    End Function
+
+    <Fact>
+    Public Sub Finestra_TracciatoDallaTavolozza_SalvatoNelMenu_Esporta()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        Dim bv = Global.cytaVan.My.MyProject.Forms.backstageView_info
+        CaricaTimbrature()
+        TracciatiEsportazione.Clear()
+        Using u As New Utente(F("t.txt"))
+            mp.Show()
+            ' File > Tracciati: nuovo tracciato, codice e nome, poi i "+" di dd MM yy HH mm I N v.
+            mp.RibbonMenu.ShowApplicationButtonContentControl()
+            bv.BackStageControl.SelectedTab = bv.bvtExport
+            bv.btnAggiungiTracciato.PerformClick()
+            bv.CodiceTracciato.Text = "T2"
+            bv.NomeTraccitato.Text = "Paghe"
+            bv.chkInserisciSeparatori.Checked = True
+            For Each cella In {(7, 7), (7, 5), (4, 4), (7, 1), (7, 2), (7, 11), (7, 10), (4, 13)}
+                Premi(bv.GrigliaCampi, cella.Item1, cella.Item2)
+            Next
+            Assert.Equal("dd/MM/yy HH:mm I N v", bv.Tracciato.Text)
+            bv.btnRegistraTracciati.PerformClick()
+            Assert.Contains("Codice=""T2""", File.ReadAllText(Path.Combine(Application.StartupPath, "_cytaVan_Config.xml")))
+            Voce(mp, "T2 - Paghe").PerformClick()
+            mp.Close()
+            Assert.Equal({"Operazione eseguita!", "Operazione completata"}, u.Messaggi)
+        End Using
+        Assert.Equal({"15/12/26 08:00 7 R 1 ", "15/12/26 12:30 7 R 4 ", "15/12/26 09:15 9 V 2 "}, File.ReadAllLines(F("t.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub Finestra_UscitaSalva_AvvioRicaricaPresenzeECollaboratori()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        CaricaTimbrature()
+        Programma.Opzioni.flag_Presenze_SalvaUscita = 1
+        Programma.Opzioni.flag_Collaboratori_SalvaUscita = 1
+        Dim prima = Elenco()
+        mp.Show()
+        mp.Close()
+        timbrate.Clear()
+        utenti.Clear()
+        ' All'avvio, con le opzioni di caricamento, Main fa questo.
+        UtentiDisponibili_Carica()
+        _importXML(Global.cytaVan.My.MyProject.Forms.MenuPrincipale.Presenze, Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"))
+        Assert.Equal(prima, Elenco())
+        Assert.Equal({"ROSSI MARIO|42|1234", "VERDI ANNA|43|"}, utenti.Select(Function(c) c.UserName & "|" & c.CardID & "|" & c.Password))
     End Sub
 
 End Class
