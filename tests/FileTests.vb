@@ -19,7 +19,7 @@ Public Class FileTests
     Private Shared ReadOnly Bin As String = Path.GetDirectoryName(New Uri(GetType(FileTests).Assembly.CodeBase).LocalPath)
     Private ReadOnly _Cartella As String = Path.Combine(Path.GetTempPath(), "cytaVan_file_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly _CulturaPrecedente As CultureInfo = Thread.CurrentThread.CurrentCulture
-    Private ReadOnly _FileProgramma As String() = {"_cytaVan.xml", "_cytaVan_Config.xml", "file_reg_ko.txt"}
+    Private ReadOnly _FileProgramma As String() = {"_cytaVan.xml", "_cytaVan_Config.xml", "file_reg_ko.txt", "utenti.csv"}
 
     ' Tre timbrature nel tracciato CSV del programma: Mario entra e esce, Anna entra soltanto.
     Private Shared ReadOnly Timbrature As String() = {
@@ -92,6 +92,16 @@ Public Class FileTests
         Scrivi("u.csv", Collaboratori)
         Esegui("/uit=" & F("u.csv") & ",/uet=" & F("u2.csv"))
         Assert.Equal(Collaboratori, File.ReadAllLines(F("u2.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub RigaComando_UetSenzaNomeFile_ScriveUtentiCsv_ELaCatenaProsegue()
+        ' CreaBatch scrive /UET senza "=" quando non si sceglie il file.
+        Scrivi("u.csv", Collaboratori)
+        Scrivi("in.csv", Timbrature)
+        Esegui("/uit=" & F("u.csv") & ",/uet,/pit=" & F("in.csv") & ",/pet=" & F("out.csv"))
+        Assert.Equal(Collaboratori, File.ReadAllLines(Path.Combine(Bin, "utenti.csv")))
+        Assert.Equal(Timbrature, File.ReadAllLines(F("out.csv")))
     End Sub
 
     <Fact>

@@ -685,12 +685,12 @@ Module base
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
                             GrigliaBase.name = "collaboratori"
-                            _utenti_exportTXT(NomeFile)
+                            utenti_exportTXT(GrigliaBase, NomeFile)
                         Case "/uit"
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
                             GrigliaBase.name = "collaboratori"
-                            _utenti_importTXT(NomeFile)
+                            utenti_importTXT(GrigliaBase, NomeFile)
                         Case "/uic" 'import utenti da web service
                             CommandLine = True
                             utenti_importCLOUD()
