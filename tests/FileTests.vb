@@ -72,6 +72,7 @@ Public Class FileTests
     Private Sub CaricaTimbrature()
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
         RegistrazioneAzienda.listaDispositivi = New List(Of ipsDevice)
+        FiltroUtente = -1
         ConfigurazioneIniziale()
         ' Opzione "foglio per operatore": il file XLS lo scrive il foglio di lavoro (quello via OleDb
         ' chiede un componente di Windows).
@@ -268,6 +269,17 @@ Public Class FileTests
             Dim anna = New HSSFWorkbook(fs).GetSheet("(9) VERDI ANNA")
             Assert.Equal({"15/12/2026", "0009", "VERDI ANNA", "0", "0"}, anna.GetRow(1).Cells.Select(Function(c) c.ToString))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Finestra_RiepilogoDiUnCollaboratoreDalNomeLungo()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        CaricaTimbrature()
+        ' Filtro "Utente" sulla barra, poi Aggiorna: "ROSSI MARIO" supera i 10 caratteri.
+        mp.cmbUtenti.EditValue = "0007 - ROSSI MARIO"
+        mp.btnRiepilogo_Aggiona.PerformClick()
+        Assert.Equal(1, mp.RiepilogoPresenze.MaxRows)
+        Assert.Equal("4,5", mp.RiepilogoPresenze.GetText(4, 1))
     End Sub
 
     Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)

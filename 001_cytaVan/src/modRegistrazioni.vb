@@ -154,15 +154,15 @@ Module modRegistrazioni
                 unaTimbrata_Nome = ""
                 If FiltroUtente >= 0 Then
                     ' The user name is trimmed, uppercased and cut to its first 10 characters. A
-                    ' punch matches only when its trimmed name equals that prefix. FiltroUtente -1
-                    ' keeps every punch.
+                    ' punch matches when its name, cut the same way, equals that prefix. FiltroUtente
+                    ' -1 keeps every punch.
                     unaTimbrata_Nome = utenti.Item(FiltroUtente).UserName.Trim.ToUpper
                     If unaTimbrata_Nome.Length > 10 Then
                         unaTimbrata_Nome = unaTimbrata_Nome.Substring(0, 10)
                     End If
                 End If
 
-                If FiltroUtente = -1 OrElse unaTimbrata_Nome = unaTimbrata.Nome.Trim.ToUpper Then
+                If FiltroUtente = -1 OrElse unaTimbrata_Nome = Left(unaTimbrata.Nome.Trim.ToUpper, 10) Then
                     _RiepilogoOrari_Add(unaTimbrata.Data, unaTimbrata.CardID, unaTimbrata.ora, unaTimbrata.Nome)
                 End If
             Next
