@@ -320,6 +320,7 @@ Public Class FileTests
             Assert.Equal("dd/MM/yy HH:mm I N v", bv.Tracciato.Text)
             bv.btnRegistraTracciati.PerformClick()
             Assert.Contains("Codice=""T2""", File.ReadAllText(Path.Combine(Application.StartupPath, "_cytaVan_Config.xml")))
+            mp.RibbonMenu.HideApplicationButtonContentControl()
             Voce(mp, "T2 - Paghe").PerformClick()
             mp.Close()
             Assert.Equal({"Operazione eseguita!", "Operazione completata"}, u.Messaggi)
