@@ -160,7 +160,7 @@ Public Class FileTests
             Dim mario = libro.GetSheet("(7) ROSSI MARIO")
             Assert.Equal("Progressivo", mario.GetRow(0).GetCell(0).StringCellValue)
             Assert.Equal("12:30:00", mario.GetRow(2).GetCell(3).StringCellValue)
-            Assert.Equal(1, mario.LastRowNum - 1)
+            Assert.Equal(2, mario.LastRowNum)
             Assert.Equal("VERDI ANNA", libro.GetSheet("(9) VERDI ANNA").GetRow(1).GetCell(5).StringCellValue)
         End Using
     End Sub
