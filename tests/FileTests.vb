@@ -134,15 +134,15 @@ Public Class FileTests
         File.WriteAllText(Path.Combine(Bin, "_cytaVan_Config.xml"),
             "<?xml version=""1.0"" encoding=""UTF-8"" standalone=""yes""?><Tracciati>" &
             "<Tracciato Codice=""T1"" Nome=""Prova""><Configurazione Formato=""0"" LarghezzaFissa=""0"">" &
-            "dd/MM/yyyy;HH:mm:ss;r;RRR;n;NNN;i;IIIIII;v;VV;p;PPP</Configurazione>" &
+            "dd/MM/yyyy;HH:mm:ss;d;H;r;RRR;n;NNN;i;IIIIII;v;VV;p;PPP</Configurazione>" &
             "<Separatori Campo="";"" Data=""/"" Ora="":"" Decimali="","" Migliaia="".""/>" &
             "<Valori><Verso Ingresso_01=""E"" Ingresso_02=""E2"" Uscita_01=""U"" Uscita_02=""U2""/>" &
             "<Timbrata Badge=""3"" Impronta=""1"" Password=""2""/></Valori></Tracciato></Tracciati>")
         Scrivi("in.csv", Timbrature)
         Esegui("/pit=" & F("in.csv") & ",/pep=T1|" & F("out.txt"))
-        Assert.Equal({"15/12/2026;08:00:00;1;001;ROSSI MARIO;ROS;7;000007;E;E ;1;001;",
-                      "15/12/2026;12:30:00;1;001;ROSSI MARIO;ROS;7;000007;U;U ;1;001;",
-                      "15/12/2026;09:15:00;2;002;VERDI ANNA;VER;9;000009;E2;E2;3;003;"}, File.ReadAllLines(F("out.txt")))
+        Assert.Equal({"15/12/2026;08:00:00;15;8;1;001;ROSSI MARIO;ROS;7;000007;E;E ;1;001;",
+                      "15/12/2026;12:30:00;15;12;1;001;ROSSI MARIO;ROS;7;000007;U;U ;1;001;",
+                      "15/12/2026;09:15:00;15;9;2;002;VERDI ANNA;VER;9;000009;E2;E2;3;003;"}, File.ReadAllLines(F("out.txt")))
     End Sub
 
     <Fact>

@@ -79,12 +79,13 @@ Partial Module modImportExport
                         ' next token.
                         Select Case campoDaScrivere.Substring(0, 1)
                             Case "H", "m", "s"
-                                ' The whole token is the format string, so "HH:mm" gives "08:05".
-                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.ora.ToString(campoDaScrivere)
+                                ' The whole token is the format string, so "HH:mm" gives "08:05"; a one-letter
+                                ' token gets "%" so that "H" gives "8" and not a standard .NET format.
+                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.ora.ToString(If(campoDaScrivere.Length = 1, "%", "") & campoDaScrivere)
                                 Scrittura = True
                                 daScrivere = True
                             Case "y", "M", "d"
-                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.Data.ToString(campoDaScrivere)
+                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.Data.ToString(If(campoDaScrivere.Length = 1, "%", "") & campoDaScrivere)
                                 Scrittura = True
                                 daScrivere = True
                             Case "r"
