@@ -380,6 +380,7 @@ Namespace DevExpress.XtraBars
                 Dim editor = riquadro.Controls(0)
                 didascalia.Text = Caption
                 riquadro.Width = EditWidth + If(Caption = "", 0, didascalia.PreferredWidth + 3)
+                riquadro.MinimumSize = riquadro.Size
                 host.Size = riquadro.Size
                 If TypeOf editor Is ComboBox Then
                     Dim elenco = DirectCast(editor, ComboBox)
