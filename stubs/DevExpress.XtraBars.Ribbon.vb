@@ -188,7 +188,7 @@ Namespace DevExpress.XtraBars.Ribbon
     Partial Public Class RibbonPage
         Inherits Component
 
-        Private ReadOnly _Riquadri As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False, .AutoScroll = True}
+        Private ReadOnly _Riquadri As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = True, .AutoScroll = True}
         Friend ReadOnly Scheda As New TabPage()
 
         Public ReadOnly Property Groups As New RibbonPageGroupCollection()

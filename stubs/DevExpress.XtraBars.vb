@@ -365,7 +365,7 @@ Namespace DevExpress.XtraBars
             For Each o In repo.Items
                 elenco.Items.Add(o)
             Next
-            Dim i = elenco.Items.IndexOf(_EditValue)
+            Dim i = If(_EditValue Is Nothing, -1, elenco.Items.IndexOf(_EditValue))
             If i >= 0 Then elenco.SelectedIndex = i Else If elenco.DropDownStyle = ComboBoxStyle.DropDown Then elenco.Text = testo
         End Sub
 

@@ -226,6 +226,7 @@ Namespace DevExpress.XtraWizard
             If pagina.Parent IsNot Me Then Controls.Add(pagina)
             pagina.Dock = DockStyle.Fill
             If _SelectedPage Is Nothing Then Mostra(pagina) Else pagina.MostraPagina(False)
+            AggiornaPulsanti()
         End Sub
 
         Private Function Vicina(passo As Integer) As BaseWizardPage
@@ -289,9 +290,21 @@ Namespace DevExpress.XtraWizard
             _SelectedPage = pagina
             pagina.MostraPagina(True)
             pagina.BringToFront()
-            _Titolo.Text = pagina.Text
-            _Descrizione.Text = pagina.DescriptionText
-            Dim ultima = TypeOf pagina Is CompletionWizardPage OrElse Vicina(1) Is Nothing
+            AggiornaTestata()
+            AggiornaPulsanti()
+        End Sub
+
+        ''' <summary>Titolo e descrizione della pagina mostrata.</summary>
+        Friend Sub AggiornaTestata()
+            If _SelectedPage Is Nothing Then Return
+            _Titolo.Text = _SelectedPage.Text
+            _Descrizione.Text = _SelectedPage.DescriptionText
+        End Sub
+
+        ''' <summary>Indietro attivo se c'è una pagina prima; Fine al posto di Avanti sull'ultima pagina.</summary>
+        Friend Sub AggiornaPulsanti()
+            If _SelectedPage Is Nothing Then Return
+            Dim ultima = TypeOf _SelectedPage Is CompletionWizardPage OrElse Vicina(1) Is Nothing
             _Indietro.Enabled = Vicina(-1) IsNot Nothing
             _Avanti.Visible = Not ultima
             _Fine.Visible = ultima
@@ -328,7 +341,24 @@ Namespace DevExpress.XtraWizard
 
         Private _Visible As Boolean = True
 
-        Public Property DescriptionText As String = ""
+        Private _DescriptionText As String = ""
+
+        Public Property DescriptionText As String
+            Get
+                Return _DescriptionText
+            End Get
+            Set(value As String)
+                _DescriptionText = value
+                Dim procedura = TryCast(Parent, WizardControl)
+                If procedura IsNot Nothing Then procedura.AggiornaTestata()
+            End Set
+        End Property
+
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            MyBase.OnTextChanged(e)
+            Dim procedura = TryCast(Parent, WizardControl)
+            If procedura IsNot Nothing Then procedura.AggiornaTestata()
+        End Sub
 
         Public Shadows Property Visible As Boolean
             Get
@@ -336,6 +366,8 @@ Namespace DevExpress.XtraWizard
             End Get
             Set(value As Boolean)
                 _Visible = value
+                Dim procedura = TryCast(Parent, WizardControl)
+                If procedura IsNot Nothing Then procedura.AggiornaPulsanti()
             End Set
         End Property
 
