@@ -41,7 +41,7 @@ Partial Class CreaBatch
         Me.lblO_Cloud = New DevExpress.XtraEditors.LabelControl()
         Me.panelO_File = New DevExpress.XtraEditors.PanelControl()
         Me.lblO_File = New Label()
-        Me.txtO_File = New GARVAREN.ipsTextBOX()
+        Me.txtO_File = New GARVAREN.draleZo()
         Me.cmbO_TipoFile = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.Label2 = New Label()
         Me.panelO_Dispositivo = New DevExpress.XtraEditors.PanelControl()
@@ -60,7 +60,7 @@ Partial Class CreaBatch
         Me.cmbD_AccodaFile = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.lblD_AccodaFile = New Label()
         Me.Label1 = New Label()
-        Me.txtD_File = New GARVAREN.ipsTextBOX()
+        Me.txtD_File = New GARVAREN.draleZo()
         Me.cmbD_TipoFile = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.Label3 = New Label()
         Me.panelD_Dispositivo = New DevExpress.XtraEditors.PanelControl()
@@ -323,7 +323,7 @@ Partial Class CreaBatch
         '
         'txtO_File
         '
-        Me.txtO_File.Alignment = GARVAREN.opz_Alignment.Sinistra
+        Me.txtO_File.Alignment = GARVAREN.opz_Alignment.a_Left
         Me.txtO_File.Anchor = CType(((AnchorStyles.Top Or AnchorStyles.Left) _
             Or AnchorStyles.Right), AnchorStyles)
         Me.txtO_File.AutoSelection = True
@@ -332,28 +332,28 @@ Partial Class CreaBatch
         Me.txtO_File.BorderColor_Active = Color.DeepSkyBlue
         Me.txtO_File.BorderColor_Error = Color.Red
         Me.txtO_File.ButtonCaption = ""
-        Me.txtO_File.ButtonKeyCode = GARVAREN.opz_TastiFunzione.F4
-        Me.txtO_File.ButtonManager = GARVAREN.opz_TastiFunzione.F7
+        Me.txtO_File.ButtonKeyCode = GARVAREN.opz_TastiFunzione.tf_F04
+        Me.txtO_File.ButtonManager = GARVAREN.opz_TastiFunzione.tf_F07
         Me.txtO_File.ButtonPicture = CType(Nothing, Image)
         Me.txtO_File.Check_Value = False
         Me.txtO_File.CheckBox = False
-        Me.txtO_File.CheckKeyCode = GARVAREN.opz_TastiFunzione.F12
+        Me.txtO_File.CheckKeyCode = GARVAREN.opz_TastiFunzione.tf_F12
         Me.txtO_File.ClasseDati = Nothing
         Me.txtO_File.ClasseDati_Automatismi = False
         Me.txtO_File.ClasseDati_ErroreCampo = False
         Me.txtO_File.classeDati_RisultatoCampo = "Codice"
         Me.txtO_File.classeDati_RisultatoLabel = "Descrizione"
-        Me.txtO_File.ColorScheme = GARVAREN.opz_ColorScheme.Standard
+        Me.txtO_File.ColorScheme = GARVAREN.opz_ColorScheme.cs_UseRegistrySettings
         Me.txtO_File.Date_Day = 0
         Me.txtO_File.Date_Month = "0"
         Me.txtO_File.Date_Year = "0"
-        Me.txtO_File.DefaultValue = GARVAREN.opz_DefaultValue.Non_specificato
-        Me.txtO_File.ExecuteButton = GARVAREN.opz_TastiFunzione.F11
+        Me.txtO_File.DefaultValue = GARVAREN.opz_DefaultValue.dv_None
+        Me.txtO_File.ExecuteButton = GARVAREN.opz_TastiFunzione.tf_F11
         Me.txtO_File.ExecuteCommand = ""
         Me.txtO_File.ExecuteDescription = ""
         Me.txtO_File.fieldDecimal = CType(0, Byte)
         Me.txtO_File.FieldFormat = ""
-        Me.txtO_File.FieldType = GARVAREN.opz_TipoCampo.Carattere
+        Me.txtO_File.FieldType = GARVAREN.opz_TipoCampo.t_Text
         Me.txtO_File.FormattedText = ""
         Me.txtO_File.FreeText01 = Nothing
         Me.txtO_File.FreeText02 = Nothing
@@ -371,11 +371,11 @@ Partial Class CreaBatch
         Me.txtO_File.FunctionKey11_Description = Nothing
         Me.txtO_File.FunctionKey12_Description = Nothing
         Me.txtO_File.HasChanged = False
-        Me.txtO_File.HasChanged_Control = GARVAREN.opz_ChangedValue.NonGestito
+        Me.txtO_File.HasChanged_Control = GARVAREN.opz_ChangedValue.cv_Change
         Me.txtO_File.HideButton = False
         Me.txtO_File.Label_FormattazioneAutomatica = True
         Me.txtO_File.Label_Oggetto = Nothing
-        Me.txtO_File.Label_StileFormattazione = GARVAREN.opz_StileFormattazione.Tutte_le_parole_Maiuscolo
+        Me.txtO_File.Label_StileFormattazione = GARVAREN.opz_StileFormattazione.ofStyle_Flat
         Me.txtO_File.Label_Text = ""
         Me.txtO_File.Location = New Point(141, 29)
         Me.txtO_File.Margin = New Padding(2, 0, 0, 0)
@@ -401,7 +401,7 @@ Partial Class CreaBatch
         Me.txtO_File.Size = New Size(361, 23)
         Me.txtO_File.SQLFilter = False
         Me.txtO_File.TabIndex = 65
-        Me.txtO_File.TextAlign = GARVAREN.opz_Alignment.Sinistra
+        Me.txtO_File.TextAlign = GARVAREN.opz_Alignment.a_Left
         Me.txtO_File.Time_Hours = 0
         Me.txtO_File.Time_Minute = 0
         Me.txtO_File.Time_Seconds = 0
@@ -617,7 +617,7 @@ Partial Class CreaBatch
         '
         'txtD_File
         '
-        Me.txtD_File.Alignment = GARVAREN.opz_Alignment.Sinistra
+        Me.txtD_File.Alignment = GARVAREN.opz_Alignment.a_Left
         Me.txtD_File.Anchor = CType(((AnchorStyles.Top Or AnchorStyles.Left) _
             Or AnchorStyles.Right), AnchorStyles)
         Me.txtD_File.AutoSelection = True
@@ -626,28 +626,28 @@ Partial Class CreaBatch
         Me.txtD_File.BorderColor_Active = Color.DeepSkyBlue
         Me.txtD_File.BorderColor_Error = Color.Red
         Me.txtD_File.ButtonCaption = ""
-        Me.txtD_File.ButtonKeyCode = GARVAREN.opz_TastiFunzione.F4
-        Me.txtD_File.ButtonManager = GARVAREN.opz_TastiFunzione.F7
+        Me.txtD_File.ButtonKeyCode = GARVAREN.opz_TastiFunzione.tf_F04
+        Me.txtD_File.ButtonManager = GARVAREN.opz_TastiFunzione.tf_F07
         Me.txtD_File.ButtonPicture = CType(Nothing, Image)
         Me.txtD_File.Check_Value = False
         Me.txtD_File.CheckBox = False
-        Me.txtD_File.CheckKeyCode = GARVAREN.opz_TastiFunzione.F12
+        Me.txtD_File.CheckKeyCode = GARVAREN.opz_TastiFunzione.tf_F12
         Me.txtD_File.ClasseDati = Nothing
         Me.txtD_File.ClasseDati_Automatismi = False
         Me.txtD_File.ClasseDati_ErroreCampo = False
         Me.txtD_File.classeDati_RisultatoCampo = "Codice"
         Me.txtD_File.classeDati_RisultatoLabel = "Descrizione"
-        Me.txtD_File.ColorScheme = GARVAREN.opz_ColorScheme.Standard
+        Me.txtD_File.ColorScheme = GARVAREN.opz_ColorScheme.cs_UseRegistrySettings
         Me.txtD_File.Date_Day = 0
         Me.txtD_File.Date_Month = "0"
         Me.txtD_File.Date_Year = "0"
-        Me.txtD_File.DefaultValue = GARVAREN.opz_DefaultValue.Non_specificato
-        Me.txtD_File.ExecuteButton = GARVAREN.opz_TastiFunzione.F11
+        Me.txtD_File.DefaultValue = GARVAREN.opz_DefaultValue.dv_None
+        Me.txtD_File.ExecuteButton = GARVAREN.opz_TastiFunzione.tf_F11
         Me.txtD_File.ExecuteCommand = ""
         Me.txtD_File.ExecuteDescription = ""
         Me.txtD_File.fieldDecimal = CType(0, Byte)
         Me.txtD_File.FieldFormat = ""
-        Me.txtD_File.FieldType = GARVAREN.opz_TipoCampo.Carattere
+        Me.txtD_File.FieldType = GARVAREN.opz_TipoCampo.t_Text
         Me.txtD_File.FormattedText = ""
         Me.txtD_File.FreeText01 = Nothing
         Me.txtD_File.FreeText02 = Nothing
@@ -665,11 +665,11 @@ Partial Class CreaBatch
         Me.txtD_File.FunctionKey11_Description = Nothing
         Me.txtD_File.FunctionKey12_Description = Nothing
         Me.txtD_File.HasChanged = False
-        Me.txtD_File.HasChanged_Control = GARVAREN.opz_ChangedValue.NonGestito
+        Me.txtD_File.HasChanged_Control = GARVAREN.opz_ChangedValue.cv_Change
         Me.txtD_File.HideButton = False
         Me.txtD_File.Label_FormattazioneAutomatica = True
         Me.txtD_File.Label_Oggetto = Nothing
-        Me.txtD_File.Label_StileFormattazione = GARVAREN.opz_StileFormattazione.Tutte_le_parole_Maiuscolo
+        Me.txtD_File.Label_StileFormattazione = GARVAREN.opz_StileFormattazione.ofStyle_Flat
         Me.txtD_File.Label_Text = ""
         Me.txtD_File.Location = New Point(141, 29)
         Me.txtD_File.Margin = New Padding(2, 0, 0, 0)
@@ -695,7 +695,7 @@ Partial Class CreaBatch
         Me.txtD_File.Size = New Size(361, 23)
         Me.txtD_File.SQLFilter = False
         Me.txtD_File.TabIndex = 65
-        Me.txtD_File.TextAlign = GARVAREN.opz_Alignment.Sinistra
+        Me.txtD_File.TextAlign = GARVAREN.opz_Alignment.a_Left
         Me.txtD_File.Time_Hours = 0
         Me.txtD_File.Time_Minute = 0
         Me.txtD_File.Time_Seconds = 0
@@ -871,7 +871,7 @@ Partial Class CreaBatch
     Friend WithEvents lblO_Cloud As DevExpress.XtraEditors.LabelControl
     Friend WithEvents panelO_File As DevExpress.XtraEditors.PanelControl
     Friend WithEvents lblO_File As Label
-    Friend WithEvents txtO_File As GARVAREN.ipsTextBOX
+    Friend WithEvents txtO_File As GARVAREN.draleZo
     Friend WithEvents cmbO_TipoFile As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents Label2 As Label
     Friend WithEvents panelO_Dispositivo As DevExpress.XtraEditors.PanelControl
@@ -882,7 +882,7 @@ Partial Class CreaBatch
     Friend WithEvents lblO_TipoLettura As Label
     Friend WithEvents panelD_File As DevExpress.XtraEditors.PanelControl
     Friend WithEvents Label1 As Label
-    Friend WithEvents txtD_File As GARVAREN.ipsTextBOX
+    Friend WithEvents txtD_File As GARVAREN.draleZo
     Friend WithEvents cmbD_TipoFile As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents Label3 As Label
     Friend WithEvents panelD_Dispositivo As DevExpress.XtraEditors.PanelControl

@@ -14,7 +14,7 @@ Partial Public Class MenuPrincipale
     ''' Like any reference field this is Nothing until the class assigns it, so each use has to be
     ''' reached only after a device has been set.
     ''' </summary>
-    Private Dispositivo As base.garvarenDevice
+    Private Dispositivo As base.ipsDevice
     ''' <summary>
     ''' Declared without a size, so the array is Nothing, not empty, until it is assigned or
     ''' ReDim'd. Reading Length or looping over it before then throws.

@@ -155,11 +155,11 @@ Partial Public Class backstageView_info
 
         Dim i As Integer
         Dim myString As String
-        Dim D As New garvarenDevice
+        Dim D As New ipsDevice
 
         For i = 0 To Griglia.DataRowCnt - 1
 
-            D = New garvarenDevice
+            D = New ipsDevice
 
             If IP_Valido(i + 1) = False Then
 

@@ -49,9 +49,9 @@ Partial Class backstageView_info
     Friend WithEvents SetDataOra_Invio As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents Label13 As Label
     Friend WithEvents bvtData As DevExpress.XtraBars.Ribbon.BackstageViewTabItem
-    Friend WithEvents setORA As GARVAREN.garvarenTextBOX
+    Friend WithEvents setORA As GARVAREN.draleZo
     Friend WithEvents Label15 As Label
-    Friend WithEvents SetDATA As GARVAREN.garvarenTextBOX
+    Friend WithEvents SetDATA As GARVAREN.draleZo
     Friend WithEvents Label14 As Label
     Friend WithEvents Timer1 As Timer
     Friend WithEvents ComboBox1 As ComboBox
@@ -88,13 +88,13 @@ Partial Class backstageView_info
     Friend WithEvents btnCloud_Registra As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents PanelControl3 As DevExpress.XtraEditors.PanelControl
     Friend WithEvents btnCloud_Test As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents Cloud_PIVA As GARVAREN.garvarenTextBOX
+    Friend WithEvents Cloud_PIVA As GARVAREN.draleZo
     Friend WithEvents Label24 As Label
     Friend WithEvents Label20 As Label
     Friend WithEvents Label22 As Label
     Friend WithEvents Label21 As Label
-    Friend WithEvents Cloud_CodiceCliente As GARVAREN.garvarenTextBOX
-    Friend WithEvents Cloud_CodiceAzienda As GARVAREN.garvarenTextBOX
+    Friend WithEvents Cloud_CodiceCliente As GARVAREN.draleZo
+    Friend WithEvents Cloud_CodiceAzienda As GARVAREN.draleZo
     Friend WithEvents Label18 As Label
     Friend WithEvents bvtCloud As DevExpress.XtraBars.Ribbon.BackstageViewTabItem
     Friend WithEvents PanelControl13 As DevExpress.XtraEditors.PanelControl
@@ -126,8 +126,8 @@ Partial Class backstageView_info
     Friend WithEvents splitExport_Configurazione As DevExpress.XtraEditors.SplitContainerControl
     Friend WithEvents lblTracciato As Label
     Friend WithEvents lblNomeTracciato As Label
-    Friend WithEvents Tracciato As GARVAREN.garvarenTextBOX
-    Friend WithEvents NomeTraccitato As GARVAREN.garvarenTextBOX
+    Friend WithEvents Tracciato As GARVAREN.draleZo
+    Friend WithEvents NomeTraccitato As GARVAREN.draleZo
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
     Friend WithEvents chkLarghezzaFissa As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents lblDestinazione As Label
@@ -135,7 +135,7 @@ Partial Class backstageView_info
     Friend WithEvents btnAggiungiTracciato As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents btnRimuoviTracciato As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents lblCodiceTracciato As Label
-    Friend WithEvents CodiceTracciato As GARVAREN.garvarenTextBOX
+    Friend WithEvents CodiceTracciato As GARVAREN.draleZo
     Friend WithEvents grpExport_Configurazione As DevExpress.XtraEditors.PanelControl
     Friend WithEvents Label30 As Label
     Friend WithEvents grpSeparatori As DevExpress.XtraEditors.PanelControl
@@ -176,14 +176,14 @@ Partial Class backstageView_info
     Friend WithEvents Label41 As Label
     Friend WithEvents Label42 As Label
     Friend WithEvents PanelControl23 As DevExpress.XtraEditors.PanelControl
-    Friend WithEvents TextBOX_Squilli As GARVAREN.garvarenTextBOX
+    Friend WithEvents TextBOX_Squilli As GARVAREN.draleZo
     Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents btnLeggiAllarmi As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents groupIE_XLS As DevExpress.XtraEditors.GroupControl
     Friend WithEvents opz_XMLFoglioOperatore As DevExpress.XtraEditors.ToggleSwitch
     Friend WithEvents Label43 As Label
     Friend WithEvents GroupIE_CSV As DevExpress.XtraEditors.GroupControl
-    Friend WithEvents opz_CSVChar As GARVAREN.garvarenTextBOX
+    Friend WithEvents opz_CSVChar As GARVAREN.draleZo
     Friend WithEvents Label45 As Label
 
     Public Event _ListaTracciatiChanghe As _ListaTracciatiChangheEventHandler

@@ -407,7 +407,7 @@ Partial Module modImportExport
 		'Elaborazione dati
 		Try
 			logVisualizza($"Creazione file buffer ({FileName})...")
-			For Each riga As garvarenTimbrate In timbrate
+			For Each riga As ipsTimbrate In timbrate
 				' Every punch is written, hidden ones and CardID 0 included, as pipe-separated
 				' fields, for example "0012|000077|0000000345|Nome|4|dd/MM/yyyy|08:30:15|1".
 				Linea = String.Format("{0}|{1}|{2}|{3}|{4}|{5}|{6}|{7}",

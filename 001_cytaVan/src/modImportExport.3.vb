@@ -32,7 +32,7 @@ Partial Module modImportExport
 
         Dim valoreDiVerso As Object
         Dim valoreDiVerifica As Object
-        Dim classeTimbrata As garvarenTimbrate
+        Dim classeTimbrata As ipsTimbrate
         Dim dipendente As Integer
         Dim badge As Integer
 
@@ -359,7 +359,7 @@ escid:
                         Dim strLin As String = MyReader.ReadLine
                         Riga += 1
 
-                        Dim CT As New garvarenTimbrate
+                        Dim CT As New ipsTimbrate
 
                         ' Fields are positional, split on the separator from the options. A short
                         ' line fills only the leading fields and leaves the rest at their
@@ -414,7 +414,7 @@ escid:
 
         X = 0
 
-        Dim timb As garvarenTimbrate
+        Dim timb As ipsTimbrate
         Try
             ' A missing file is not an error: the list stays empty and the result is success.
             If File.Exists(FileName) Then
@@ -426,7 +426,7 @@ escid:
                             Dim linea As String = MyReader.ReadLine()
                             X += 1
 
-                            timb = New garvarenTimbrate
+                            timb = New ipsTimbrate
 
                             ' Tab-separated columns: 0 enroll number, 1 device, 2 card, 3 name, 4
                             ' verification, 5 state, 6 date and time.
@@ -500,7 +500,7 @@ escid:
 
         X = 0
 
-        Dim timb As garvarenTimbrate
+        Dim timb As ipsTimbrate
         Try
             If File.Exists(FileName) Then
                 Dim Dat As DateTime
@@ -512,7 +512,7 @@ escid:
                             Dim linea As String = MyReader.ReadLine()
                             X += 1
 
-                            timb = New garvarenTimbrate
+                            timb = New ipsTimbrate
 
                             ' The line is split on a single space, so fields must be separated by
                             ' exactly one. A doubled space gives an empty field and shifts the
@@ -586,7 +586,7 @@ escid:
                     ' Do...Loop While reads once before testing EndOfStream. On an empty file
                     ' ReadLine returns Nothing and the Split throws, giving an error result.
                     Do
-                        Dim timb As New garvarenTimbrate
+                        Dim timb As New ipsTimbrate
                         ' Pipe-separated, eight fields: device, enroll number, card, name,
                         ' direction, date, time, verification. There is no per-line Catch, so the
                         ' first bad line stops the import and keeps the lines read before it.

@@ -108,7 +108,7 @@ Partial Module modImportExport
                             Try
                                 Select Case OggettoGriglia.Name.ToLower
                                     Case "Presenze".ToLower
-                                        Dim tim As garvarenTimbrate = Nothing
+                                        Dim tim As ipsTimbrate = Nothing
                                         c = 0
                                         If Colonne >= c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
@@ -167,7 +167,7 @@ Partial Module modImportExport
                                     Case "RiepilogoPresenze".ToLower
 
                                     Case "Collaboratori".ToLower
-                                        Dim utente As garvarenUtenti = Nothing
+                                        Dim utente As ipsUtenti = Nothing
                                         c = 0
                                         If Colonne >= c Then
                                             If Not IsDBNull(Riga.Item(c)) Then

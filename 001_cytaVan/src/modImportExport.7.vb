@@ -106,7 +106,7 @@ Partial Module modImportExport
 
 
                 Try
-                  For Each User As garvarenUtenti In (From X As garvarenUtenti In utenti Where X.Enabled = 1)
+                  For Each User As ipsUtenti In (From X As ipsUtenti In utenti Where X.Enabled = 1)
                     Dim TTemp As DataTable = TModello
                     ' Each sheet is named "(EnrollNumber) UserName", e.g. enrolment 12 gives "(12)
                     ' Name".
@@ -202,7 +202,7 @@ Partial Module modImportExport
                 TempDs.Tables.Clear()
 
                 ' Unlike the punch export, this creates a table for every user, enabled or not.
-                For Each User As garvarenUtenti In utenti
+                For Each User As ipsUtenti In utenti
                   Dim TTemp As New DataTable(String.Format("({0}) {1}", User.EnrollNumber, User.UserName).Trim)
                   TempDs.Tables.Add(TTemp)
                 Next

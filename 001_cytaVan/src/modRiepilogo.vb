@@ -7,7 +7,7 @@ Module modRiepilogo
         ' count.
         OggettoGriglia.MaxRows = 0
         OggettoGriglia.MaxRows = Riepilogo.Count
-        Programma.garvarenStat.NumeroGiorniErrori = 0
+        Programma.ipsStat.NumeroGiorniErrori = 0
         Try
 
 
@@ -21,7 +21,7 @@ Module modRiepilogo
 
                     If Riepilogo.Item(i).Nome Is Nothing OrElse Riepilogo.Item(i).Nome.Length = 0 Then
                         Dim IDUtente As Integer = Utenti_TrovaCodice(Riepilogo.Item(i).CardID)
-                        Dim Elemento As garvarenRiepilogo = Riepilogo.Item(i)
+                        Dim Elemento As ipsRiepilogo = Riepilogo.Item(i)
                         ' A negative index from Utenti_TrovaCodice means the card has no user, so
                         ' the name becomes empty.
                         Elemento.Nome = If(IDUtente >= 0, utenti.Item(IDUtente).UserName, "")
@@ -49,13 +49,13 @@ Module modRiepilogo
                 If Riepilogo.Item(i).Errore Then
                     OggettoGriglia.SetText(6, i + 1, "Dati incompleti")
                     OggettoGriglia.rowColor(i + 1, Color.Red, Color.White)
-                    Programma.garvarenStat.NumeroGiorniErrori += 1
+                    Programma.ipsStat.NumeroGiorniErrori += 1
                 Else
                     OggettoGriglia.SetText(5, i + 1, Riepilogo.Item(i).Ore60)
                 End If
             Next
             ' The day count is taken from the grid's filled rows, not from Riepilogo.Count.
-            Programma.garvarenStat.NumeroGiorni = OggettoGriglia.DataRowCnt
+            Programma.ipsStat.NumeroGiorni = OggettoGriglia.DataRowCnt
 
             MenuPrincipale.Lista_CaricaInfo()
         Catch ex As Exception
@@ -66,13 +66,13 @@ Module modRiepilogo
     Public Sub _RiepilogoOrari_Add(ByVal Data As Date, ByVal CardID As Integer, ByVal Orario As Date, ByVal Nome As String)
 
         Dim Eseguito As Boolean = False
-        Dim n As garvarenOrari
+        Dim n As ipsOrari
         Dim Orari As New List(Of DateTime)
 
         Try
 
 
-            For Each r As garvarenOrari In RiepilogoOrari
+            For Each r As ipsOrari In RiepilogoOrari
                 'trovato il card e data, aggiungo solamente l'orario
                 If r.CardID = CardID AndAlso r.Data.ToShortDateString = Data.ToShortDateString Then
                     Eseguito = True
