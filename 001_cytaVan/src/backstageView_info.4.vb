@@ -51,7 +51,7 @@ Partial Public Class backstageView_info
 #End Region
 
 
-    Private Delegate Sub _ListaTracciatiChangheEventHandler()
+    Public Delegate Sub _ListaTracciatiChangheEventHandler()
 
 
 #Region " ---------- TRACCIATO FILE EXPORT ---------- "

@@ -512,7 +512,7 @@ Module modWEB
         End Try
 
         Try
-            Dim md5Service As New Security.Cryptography.MD5CryptoServiceProvider
+            Dim md5Service As New System.Security.Cryptography.MD5CryptoServiceProvider
 
             'creiamo l'hash 
 
@@ -539,7 +539,7 @@ Module modWEB
         Return codice
     End Function
     Public Function hashCODE_CreateStandard(Valore As String) As String
-        Using md5 As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
+        Using md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
             Dim hash As Byte() = md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(Valore))
             Dim sb As New System.Text.StringBuilder()
 
