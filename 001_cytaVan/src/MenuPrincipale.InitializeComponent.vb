@@ -153,7 +153,7 @@ Partial Class MenuPrincipale
         Me.RibbonMenu.Location = New System.Drawing.Point(0, 0)
         Me.RibbonMenu.Name = "RibbonMenu"
         Me.RibbonMenu.PageCategories.AddRange(New DevExpress.XtraBars.Ribbon.RibbonPageCategory() {Me.RibbonPagePresenze, Me.RibbonPageUtenti})
-        Me.RibbonMenu.Pages.AddRange(New DevExpress.XtraBars.Ribbon.RibbonPage() {Me.pagePresenze, Me.PageUtenti, Me.pageRiepilogo})
+        Me.RibbonMenu.Pages.AddRange(New DevExpress.XtraBars.Ribbon.RibbonPage() {Me.PageUtenti, Me.pagePresenze, Me.pageRiepilogo})
         Me.RibbonMenu.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemComboBox1, Me.RepositoryItemComboBox2, Me._cmblistaUtenti, Me.RepositoryItemDateEdit1, Me.RepositoryItemDateEdit2, Me.Progressbar})
         Me.RibbonMenu.Size = New System.Drawing.Size(1184, 143)
         Me.RibbonMenu.StatusBar = Me.RibbonStatusBar1
@@ -698,7 +698,7 @@ Partial Class MenuPrincipale
         Me.tabScreen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tabScreen.Location = New System.Drawing.Point(0, 143)
         Me.tabScreen.Name = "tabScreen"
-        Me.tabScreen.SelectedTabPage = Me.tabRecordPresenze
+        Me.tabScreen.SelectedTabPage = Me.tabUtenti
         Me.tabScreen.Size = New System.Drawing.Size(944, 594)
         Me.tabScreen.TabIndex = 0
         Me.tabScreen.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.tabRecordPresenze, Me.tabUtenti, Me.tabPresenze})

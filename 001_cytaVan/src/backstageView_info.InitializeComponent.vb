@@ -478,7 +478,7 @@ Partial Class backstageView_info
         Me.Label6.Location = New System.Drawing.Point(20, 262)
         Me.Label6.Name = "Label6"
         Me.Label6.TabIndex = 11
-        Me.Label6.Text = "Azienda:"
+        Me.Label6.Text = "Produttore:"
         '
         'lblAzienda
         '
@@ -486,7 +486,7 @@ Partial Class backstageView_info
         Me.lblAzienda.Name = "lblAzienda"
         Me.lblAzienda.Size = New System.Drawing.Size(500, 20)
         Me.lblAzienda.TabIndex = 12
-        Me.lblAzienda.Text = ""
+        Me.lblAzienda.Text = "Fornitore Esempio s.r.l."
         '
         'Label4
         '
