@@ -377,7 +377,6 @@ Partial Class MenuPrincipale
         '
         Me.cmbUtenti.Caption = "Utente"
         Me.cmbUtenti.Edit = Me._cmblistaUtenti
-        Me.cmbUtenti.EditValue = "TUTTI"
         Me.cmbUtenti.EditWidth = 180
         Me.cmbUtenti.Name = "cmbUtenti"
         '
