@@ -270,9 +270,9 @@ Partial Public Class MenuPrincipale
                 strDataA = ""
             End If
             If checkNuovi.Checked Then
-                _RespLetture = presenze_LeggiNuove(indexDev, _TipoPeriodo, strDataDa, strDataA)
+                presenze_LeggiNuove(indexDev, _TipoPeriodo, strDataDa, strDataA)
             Else
-                _RespLetture = presenze_LeggiTutte(indexDev, _TipoPeriodo, strDataDa, strDataA)
+                presenze_LeggiTutte(indexDev, _TipoPeriodo, strDataDa, strDataA)
             End If
 
 
@@ -402,7 +402,7 @@ Partial Public Class MenuPrincipale
             Try
                 Dim _resp As RispostaFunzioni
                 ' Same 1-based to 0-based device conversion as at 248.
-                _resp = Utenti_Leggi(CShort(CShort(Val(cmbDispositivi.EditValue)) - 1))
+                Utenti_Leggi(CShort(CShort(Val(cmbDispositivi.EditValue)) - 1))
 
                 _Utenti_CaricaElenco(Collaboratori)
                 cmbUtenti_Carica(cmbUtenti)

@@ -3,6 +3,8 @@ Imports System.Text
 Imports System.Windows.Forms
 Imports cytaVan.modUtenti
 Module modR0701
+    Public fnCommHandleIndex As Integer
+    Public Const cnsPV_Min As Integer = 0
 
     ''' -----------------------------------------------------------------------------
     ''' <summary>
@@ -17,7 +19,7 @@ Module modR0701
 
         Try
             tempPrefix = CStr(anCount) + vbTab + CStr(aSEnrollNumber) + vbTab + CStr(aVerifyMode) + vbTab + CStr(aInOutMode) + vbTab
-            tempResult = Trim(Str(Year(adwDate))) + "/" + Format(Month(adwDate), "0#") + "/" + Format(Day(adwDate), "0#") + " " + Format(Hour(adwDate), "0#") + ":" + Format(Minute(adwDate), "0#") + ":" + Format(Second(adwDate), "0#")
+            tempResult = Trim(Str(Year(adwDate))) + "/" + Format(Month(adwDate), "0#") + "/" + Format(DateAndTime.Day(adwDate), "0#") + " " + Format(Hour(adwDate), "0#") + ":" + Format(Minute(adwDate), "0#") + ":" + Format(Second(adwDate), "0#")
             tempResultOneLine = tempPrefix + tempResult + vbCrLf
         Catch ex As Exception
             tempResultOneLine = vbCrLf
@@ -133,6 +135,7 @@ Module modR0701
                 Catch ex As Exception
                     logVisualizza(String.Format("Errore connessione dispositivo - numero seriale [{0}] errato", serialNumber))
                     tempSerialNumberOk = False
+                    _Device_Connect = -1
                 End Try
             Else
                 tempSerialNumberOk = False
@@ -143,6 +146,7 @@ Module modR0701
         Catch ex As Exception
             logVisualizza(String.Format("Collegamento al dispositivo non riuscito. ({0})", ex.Message))
             DeviceAttivo = False
+            _Device_Connect = -1
         End Try
     End Function
 
@@ -316,7 +320,7 @@ Module modR0701
                                     Do
                                         Dim tmpVal As Long = FK_GetUserName(fnCommHandleIndex, vnEnrollNumber, vpszName)
 
-                                        If ((lResult = cnsAddressOutOfRange) OrElse (lResult = cnsRisultatoOK)) Then Exit Do
+                                        If ((tmpVal = cnsAddressOutOfRange) OrElse (tmpVal = cnsRisultatoOK)) Then Exit Do
 
                                         lResult = FK_EnableDevice(fnCommHandleIndex, 1)
                                         lResult = FK_EnableDevice(fnCommHandleIndex, 0) 'Disable the device and ready to be read
@@ -623,7 +627,7 @@ Module modR0701
 
                                     Select Case nBackupNumber
                                         Case 0 'fingerprint 
-                                            utentet.Stringa = tmpbuff
+                                            utentet.Stringa = tmpbuff.Clone
                                             utentet.Impronta = If(utentet.Stringa.Length > 0, 1, 0)
                                         Case 10 'Password (PIN)
                                             'ritardo via MilliSleep 25 milliSecondi letto su specifiche del SDK del costruttore
@@ -749,7 +753,7 @@ Module modR0701
                         lResult = FK_PutEnrollData(CInt(fnCommHandleIndex), tabIdentificatore, cnsAbilitazionePW, utenti(index - 1).MachinePrivilege, tmpbuff, CInt(zPassword))
 
 
-                        lResult = FK_GetEnrollData(CInt(fnCommHandleIndex), tabIdentificatore, nBackupNumber, utenti(index - 1).MachinePrivilege, utenti(index - 1).Stringa, FaceLen)
+                        lResult = FK_PutEnrollData(CInt(fnCommHandleIndex), tabIdentificatore, nBackupNumber, utenti(index - 1).MachinePrivilege, utenti(index - 1).Stringa, FaceLen)
                         lResult = FK_SaveEnrollData(CInt(fnCommHandleIndex))
 
                     Next index

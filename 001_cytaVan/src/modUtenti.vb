@@ -29,13 +29,13 @@ Module modUtenti
                         ' Only the first device in the list is read with True; every later device
                         ' passes False.
                         If conta = 0 Then
-                            esito = _User_ReadRecords(Dispositivo.NumeroDispositivo, True, Dispositivo.Matricola)
+                            _User_ReadRecords(Dispositivo.NumeroDispositivo, True, Dispositivo.Matricola)
                         Else
-                            esito = _User_ReadRecords(Dispositivo.NumeroDispositivo, False, Dispositivo.Matricola)
+                            _User_ReadRecords(Dispositivo.NumeroDispositivo, False, Dispositivo.Matricola)
                         End If
                     End If
                     ' Disconnect is called whether or not the connect succeeded.
-                    esito = _Device_Disconnect(fnCommHandleindex)
+                    _Device_Disconnect(fnCommHandleindex)
                 Next
             Else
                 Dispositivo = DirectCast(Programma.Dispositivi(CInt(selezione)), ipsDevice)
@@ -46,12 +46,12 @@ Module modUtenti
                     ' conta is never assigned on this path and stays 0, so a single-device read
                     ' always takes the True branch.
                     If conta = 0 Then
-                        esito = _User_ReadRecords(Dispositivo.NumeroDispositivo, True, Dispositivo.Matricola)
+                        _User_ReadRecords(Dispositivo.NumeroDispositivo, True, Dispositivo.Matricola)
                     Else
-                        esito = _User_ReadRecords(Dispositivo.NumeroDispositivo, False, Dispositivo.Matricola)
+                        _User_ReadRecords(Dispositivo.NumeroDispositivo, False, Dispositivo.Matricola)
                     End If
                 End If
-                esito = _Device_Disconnect(fnCommHandleindex)
+                _Device_Disconnect(fnCommHandleindex)
             End If
 
 
@@ -73,9 +73,9 @@ Module modUtenti
                     Ip = FormattaIp(Dispositivo.IndirizzoIP)
                     esito = _Device_Connect(Dispositivo.TipoConnessione, Dispositivo.NumeroDispositivo, Dispositivo.Licenza, 0, 0, 5000, Ip, Dispositivo.Porta, 0, 0, Dispositivo.Matricola)
                     If esito = 0 Then
-                        esito = _User_WriteRecords(Dispositivo.NumeroDispositivo)
+                        _User_WriteRecords(Dispositivo.NumeroDispositivo)
                     End If
-                    esito = _Device_Disconnect(fnCommHandleindex)
+                    _Device_Disconnect(fnCommHandleindex)
                 Next
             Else
                 Dispositivo = DirectCast(Programma.Dispositivi(CInt(selezione)), ipsDevice)
@@ -83,9 +83,9 @@ Module modUtenti
                 Ip = FormattaIp(Dispositivo.IndirizzoIP)
                 esito = _Device_Connect(Dispositivo.TipoConnessione, Dispositivo.NumeroDispositivo, Dispositivo.Licenza, 0, 0, 5000, Ip, Dispositivo.Porta, 0, 0, Dispositivo.Matricola)
                 If esito = 0 Then
-                    esito = _User_WriteRecords(Dispositivo.NumeroDispositivo)
+                    _User_WriteRecords(Dispositivo.NumeroDispositivo)
                 End If
-                esito = _Device_Disconnect(fnCommHandleindex)
+                _Device_Disconnect(fnCommHandleindex)
             End If
         Catch ex As Exception
 
