@@ -36,6 +36,10 @@
 ' FK_LoadGeneralLogData(h, 0) loads every line and leaves the mark alone.
 ' FK_GetDeviceStatus indexes: 3 users, 4 fingerprints, 6 new log lines, 8 all log lines,
 ' 9 passwords and cards.
+' Results: cnsRisultatoOK 1; cnsRisultatoKO 0 (no such handle, or refused); cnsAddressOutOfRange at
+' the end of the loaded log (and for an enroll entry the user lacks); NessunUtente at the end of the
+' user-id list and for an enroll number with no user; PasswordScaduta is declared for the callers'
+' comparison and never returned.
 ' FK_PutEnrollData keeps the data until FK_SaveEnrollData; a password or card 0, or an empty
 ' fingerprint, is refused. FK_SetUserName adds the user when missing. The licence number and the
 ' timeouts are not checked.
@@ -127,7 +131,7 @@ Public Module FKDevice
     Private UltimoHandle As Integer = 0
 
     ''' <summary>Percorso del file del terminale con il numero macchina dato.</summary>
-    Public Function FK_PercorsoTerminale(ByVal vnMachineNumber As Integer) As String
+    Private Function PercorsoTerminale(ByVal vnMachineNumber As Integer) As String
         Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FK_Terminale_" & vnMachineNumber.ToString(CultureInfo.InvariantCulture) & ".txt")
     End Function
 
@@ -216,7 +220,7 @@ Public Module FKDevice
 
     Private Function Connetti(vnMachineNumber As Integer, Optional ip As String = Nothing, Optional porta As Integer = 0, Optional password As Integer = 0) As Integer
         Try
-            Dim percorso As String = FK_PercorsoTerminale(vnMachineNumber)
+            Dim percorso As String = PercorsoTerminale(vnMachineNumber)
             If Not File.Exists(percorso) Then Return NessunaRisposta
             Dim t As Terminale = Carica(percorso)
             If ip IsNot Nothing Then
