@@ -6,6 +6,12 @@ Imports System.Linq
 
 Public Class DeviceTests
 
+    ' Keeps this process on the X display between the program runs: Xvfb resets, dropping new
+    ' clients, each time its last client leaves.
+    Shared Sub New()
+        Application.DoEvents()
+    End Sub
+
     Private Const Terminale7 As String =
         "[INFO]" & vbLf & "Matricola=ABC12345678" & vbLf &
         "[UTENTI]" & vbLf & "1;0;1;Mario Rossi" & vbLf & "2;1;1;Anna Bianchi" & vbLf &
