@@ -348,7 +348,7 @@ Module base
 
     Public PercorsoBuffer As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_reg_ko.txt")
     Public PercorsoLogFolder As String = System.IO.Path.Combine(Application.StartupPath, "log")
-    Public PercorsoLogFile As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_reg_ko.txt")
+    Public PercorsoLogFile As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_log.txt")
     Public ScritturaLogInCorso As Boolean = False
     Public loginRichiesto As Boolean = False
 
@@ -685,12 +685,12 @@ Module base
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
                             GrigliaBase.name = "collaboratori"
-                            _utenti_exportTXT(NomeFile)
+                            utenti_exportTXT(GrigliaBase, NomeFile)
                         Case "/uit"
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
                             GrigliaBase.name = "collaboratori"
-                            _utenti_importTXT(NomeFile)
+                            utenti_importTXT(GrigliaBase, NomeFile)
                         Case "/uic" 'import utenti da web service
                             CommandLine = True
                             utenti_importCLOUD()
