@@ -5,6 +5,18 @@ Imports System.IO
 Imports System.Linq
 
 Public Class DeviceTests
+    Implements IDisposable
+
+    Private ReadOnly Cartelle As New List(Of String)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each c As String In Cartelle
+            Try
+                Directory.Delete(c, True)
+            Catch
+            End Try
+        Next
+    End Sub
 
     ' Keeps this process on the X display between the program runs: Xvfb resets, dropping new
     ' clients, each time its last client leaves.
@@ -24,10 +36,11 @@ Public Class DeviceTests
     End Function
 
     ''' <summary>Copies the built program into a new folder and writes its device table there.</summary>
-    Private Shared Function Prepara(ParamArray dispositivi() As String) As String
+    Private Function Prepara(ParamArray dispositivi() As String) As String
         Dim qui As String = Path.GetDirectoryName(New Uri(GetType(DeviceTests).Assembly.CodeBase).LocalPath)
         Dim programma As String = Path.GetFullPath(Path.Combine(qui, "..", "..", "..", "..", "001_cytaVan", "src", "bin", Path.GetFileName(Path.GetDirectoryName(qui)), "net48"))
         Dim cartella As String = Path.Combine(Path.GetTempPath(), "cytaVan_dev_" & Guid.NewGuid.ToString("N"))
+        Cartelle.Add(cartella)
         For Each f As String In Directory.GetFiles(programma, "*", SearchOption.AllDirectories)
             Dim dest As String = Path.Combine(cartella, f.Substring(programma.Length).TrimStart(Path.DirectorySeparatorChar))
             Directory.CreateDirectory(Path.GetDirectoryName(dest))
