@@ -17,13 +17,6 @@ Namespace DevExpress.Utils
         Bottom = 3
     End Enum
 
-    Public Enum HorzAlignment
-        [Default] = 0
-        Near = 1
-        Center = 2
-        Far = 3
-    End Enum
-
     Public Delegate Sub ContextItemClickEventHandler(sender As Object, e As ContextItemClickEventArgs)
 
     Partial Public Class ContextItemClickEventArgs
@@ -41,8 +34,6 @@ Namespace DevExpress.Utils
         Public Sub New(container As IContainer)
             container.Add(Me)
         End Sub
-
-        Public Property TargetControl As Control
     End Class
 End Namespace
 

@@ -30,7 +30,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Public ReadOnly Property Items As BackstageViewItemCollection
         Public Property Ribbon As RibbonControl
 
-        Public Event ItemPressed As BackstageViewItemEventHandler
         Public Event ItemClick As BackstageViewItemEventHandler
         Public Event SelectedTabChanged As BackstageViewItemEventHandler
 
@@ -53,7 +52,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Friend Sub Premuto(item As BackstageViewItemBase)
             Dim args As New BackstageViewItemEventArgs(item)
             item.OnItemPressed(args)
-            RaiseEvent ItemPressed(Me, args)
             If TypeOf item Is BackstageViewTabItem Then
                 SelectedTab = DirectCast(item, BackstageViewTabItem)
             Else
@@ -148,7 +146,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Friend Proprietario As BackstageViewControl
 
         Public Property Name As String = ""
-        Public Property Tag As Object
 
         Public Event ItemPressed As BackstageViewItemEventHandler
 
@@ -165,24 +162,6 @@ Namespace DevExpress.XtraBars.Ribbon
             End Get
             Set(value As String)
                 Pulsante.Text = value
-            End Set
-        End Property
-
-        Public Property Enabled As Boolean
-            Get
-                Return Pulsante.Enabled
-            End Get
-            Set(value As Boolean)
-                Pulsante.Enabled = value
-            End Set
-        End Property
-
-        Public Property Visible As Boolean
-            Get
-                Return Pulsante.Visible
-            End Get
-            Set(value As Boolean)
-                Pulsante.Visible = value
             End Set
         End Property
 
@@ -222,21 +201,6 @@ Namespace DevExpress.XtraBars.Ribbon
                 _ContentControl = value
                 If value Is Nothing Then Return
                 If _Selected AndAlso Proprietario IsNot Nothing Then Proprietario.MostraContenuto(value) Else value.Visible = False
-            End Set
-        End Property
-
-        Public Property Selected As Boolean
-            Get
-                Return _Selected
-            End Get
-            Set(value As Boolean)
-                If Proprietario Is Nothing Then
-                    _Selected = value
-                ElseIf value Then
-                    Proprietario.SelectedTab = Me
-                ElseIf Proprietario.SelectedTab Is Me Then
-                    Proprietario.SelectedTab = Nothing
-                End If
             End Set
         End Property
 

@@ -21,18 +21,15 @@ Namespace DevExpress.XtraBars.Ribbon
         Inherits CancelEventArgs
 
         Public ReadOnly Property Page As RibbonPage
-        Public ReadOnly Property PrevPage As RibbonPage
 
-        Public Sub New(page As RibbonPage, prevPage As RibbonPage)
+        Public Sub New(page As RibbonPage)
             Me.Page = page
-            Me.PrevPage = prevPage
         End Sub
     End Class
 
     ''' <summary>
     ''' Barra multifunzione: un pulsante "File" (mostra ApplicationButtonDropDownControl sopra la
-    ''' finestra) e una scheda per pagina. Cambiare scheda solleva SelectedPageChanging (annullabile)
-    ''' e SelectedPageChanged.
+    ''' finestra) e una scheda per pagina. Cambiare scheda solleva SelectedPageChanging (annullabile).
     ''' </summary>
     Partial Public Class RibbonControl
         Inherits System.Windows.Forms.Control
@@ -49,7 +46,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Public Property ApplicationButtonDropDownControl As Object
 
         Public Event SelectedPageChanging As RibbonPageChangingEventHandler
-        Public Event SelectedPageChanged As EventHandler
 
         Public Sub New()
             Pages = New RibbonPageCollection(Me)
@@ -59,7 +55,6 @@ Namespace DevExpress.XtraBars.Ribbon
             Controls.Add(_PulsanteFile)
             AddHandler _PulsanteFile.Click, Sub() ShowApplicationButtonContentControl()
             AddHandler _Schede.Selecting, AddressOf Schede_Selecting
-            AddHandler _Schede.Selected, Sub() RaiseEvent SelectedPageChanged(Me, EventArgs.Empty)
         End Sub
 
         Friend ReadOnly Property Schede As TabControl
@@ -80,7 +75,7 @@ Namespace DevExpress.XtraBars.Ribbon
         Private Sub Schede_Selecting(sender As Object, e As TabControlCancelEventArgs)
             Dim nuova = Pages.FirstOrDefault(Function(p) p.Scheda Is e.TabPage)
             If nuova Is Nothing Then Return
-            Dim args As New RibbonPageChangingEventArgs(nuova, SelectedPage)
+            Dim args As New RibbonPageChangingEventArgs(nuova)
             RaiseEvent SelectedPageChanging(Me, args)
             e.Cancel = args.Cancel
         End Sub
@@ -272,15 +267,6 @@ Namespace DevExpress.XtraBars.Ribbon
                 Riquadro.Enabled = value
             End Set
         End Property
-
-        Public Property Visible As Boolean
-            Get
-                Return Riquadro.Visible
-            End Get
-            Set(value As Boolean)
-                Riquadro.Visible = value
-            End Set
-        End Property
     End Class
 
     ''' <summary>Categoria di pagine: ne tiene il nome e il testo.</summary>
@@ -290,7 +276,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Property Name As String = ""
         Public Property Text As String = ""
-        Public Property Visible As Boolean = True
     End Class
 
     ''' <summary>Barra di stato: una voce per ogni collegamento di ItemLinks.</summary>

@@ -89,7 +89,7 @@ Namespace DevExpress.XtraBars
     End Class
 
     ''' <summary>
-    ''' Voce di barra: testo, stato e visibilità valgono per ogni collegamento mostrato; il clic su un
+    ''' Voce di barra: testo e visibilità valgono per ogni collegamento mostrato; il clic su un
     ''' collegamento solleva ItemClick con la voce come mittente.
     ''' </summary>
     <DesignTimeVisible(False), ToolboxItem(False)>
@@ -97,7 +97,6 @@ Namespace DevExpress.XtraBars
         Inherits Component
 
         Private _Caption As String = ""
-        Private _Enabled As Boolean = True
         Private _Visibility As BarItemVisibility = BarItemVisibility.Always
         Protected ReadOnly Voci As New List(Of ToolStripItem)
 
@@ -119,16 +118,6 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
 
-        Public Property Enabled As Boolean
-            Get
-                Return _Enabled
-            End Get
-            Set(value As Boolean)
-                _Enabled = value
-                AggiornaVoci()
-            End Set
-        End Property
-
         Public Property Visibility As BarItemVisibility
             Get
                 Return _Visibility
@@ -139,9 +128,9 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
 
-        ''' <summary>Solleva ItemClick come un clic senza collegamento.</summary>
+        ''' <summary>Solleva ItemClick come un clic sul primo collegamento mostrato.</summary>
         Public Sub PerformClick()
-            OnItemClick(Nothing)
+            OnItemClick(If(Voci.Count > 0, TryCast(Voci(0).Tag, BarItemLink), Nothing))
         End Sub
 
         ''' <summary>Ridisegna subito le voci mostrate.</summary>
@@ -179,7 +168,6 @@ Namespace DevExpress.XtraBars
 
         Protected Overridable Sub AggiornaVoce(v As ToolStripItem)
             v.Text = _Caption
-            v.Enabled = _Enabled
             v.Available = (_Visibility = BarItemVisibility.Always OrElse _Visibility = BarItemVisibility.OnlyInRuntime)
         End Sub
 

@@ -129,15 +129,6 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Public Property EditValue As Object
-            Get
-                Return Checked
-            End Get
-            Set(value As Object)
-                Checked = CBool(If(value, False))
-            End Set
-        End Property
-
         Protected Overrides Sub OnCheckedChanged(e As EventArgs)
             MyBase.OnCheckedChanged(e)
             AggiornaTesto()

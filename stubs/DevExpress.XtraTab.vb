@@ -1,10 +1,8 @@
 ' Stand-in for DevExpress.XtraTab (part of the DevExpress WinForms control suite, a vendor library
 ' not to be had here): the tab control and its pages, on top of System.Windows.Forms.TabControl.
-Imports System.ComponentModel
 
 Namespace DevExpress.XtraTab
     Public Delegate Sub TabPageChangedEventHandler(sender As Object, e As TabPageChangedEventArgs)
-    Public Delegate Sub TabPageChangingEventHandler(sender As Object, e As TabPageChangingEventArgs)
 
     Partial Public Class TabPageChangedEventArgs
         Inherits EventArgs
@@ -18,22 +16,9 @@ Namespace DevExpress.XtraTab
         End Sub
     End Class
 
-    Partial Public Class TabPageChangingEventArgs
-        Inherits CancelEventArgs
-
-        Public ReadOnly Property PrevPage As XtraTabPage
-        Public ReadOnly Property Page As XtraTabPage
-
-        Public Sub New(prevPage As XtraTabPage, page As XtraTabPage)
-            Me.PrevPage = prevPage
-            Me.Page = page
-        End Sub
-    End Class
-
     ''' <summary>
-    ''' Schede: SelectedTabPage/SelectedTabPageIndex scelgono la pagina, SelectedPageChanging
-    ''' (annullabile) e SelectedPageChanged accompagnano ogni cambio; ShowTabHeader False nasconde le
-    ''' linguette.
+    ''' Schede: SelectedTabPage/SelectedTabPageIndex scelgono la pagina, SelectedPageChanged
+    ''' accompagna ogni cambio; ShowTabHeader False nasconde le linguette.
     ''' </summary>
     Partial Public Class XtraTabControl
         Inherits TabControl
@@ -41,7 +26,6 @@ Namespace DevExpress.XtraTab
         Private _ShowTabHeader As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Private _Precedente As XtraTabPage
 
-        Public Event SelectedPageChanging As TabPageChangingEventHandler
         Public Event SelectedPageChanged As TabPageChangedEventHandler
 
         Public Property SelectedTabPage As XtraTabPage
@@ -79,13 +63,6 @@ Namespace DevExpress.XtraTab
                 End If
             End Set
         End Property
-
-        Protected Overrides Sub OnSelecting(e As TabControlCancelEventArgs)
-            MyBase.OnSelecting(e)
-            Dim args As New TabPageChangingEventArgs(SelectedTabPage, TryCast(e.TabPage, XtraTabPage))
-            RaiseEvent SelectedPageChanging(Me, args)
-            If args.Cancel Then e.Cancel = True
-        End Sub
 
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
