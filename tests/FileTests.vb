@@ -31,6 +31,12 @@ Public Class FileTests
         "000007,ROSSI MARIO,42,1234,0,1,0",
         "000009,VERDI ANNA,43,,0,1,1"}
 
+    ' Tiene questo processo sul display di Xvfb tra un lancio del programma e l'altro: Xvfb si
+    ' azzera, e rifiuta i nuovi client, ogni volta che il suo ultimo client se ne va.
+    Shared Sub New()
+        Application.DoEvents()
+    End Sub
+
     Public Sub New()
         Directory.CreateDirectory(_Cartella)
         Thread.CurrentThread.CurrentCulture = New CultureInfo("it-IT")
