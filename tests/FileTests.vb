@@ -89,9 +89,11 @@ Public Class FileTests
 
     <Fact>
     Public Sub RigaComando_PresenzeCSV_EntranoEdEsconoUguali()
-        Scrivi("in.csv", Timbrature)
+        ' Anche un ID oltre 32767: il tracciato ne ha 10 cifre.
+        Dim righe = Timbrature.Concat({"0003,1,0000040000,NERI LUCA,15/12/2026,10:00:00,000034"}).ToArray
+        Scrivi("in.csv", righe)
         Esegui("/pit=" & F("in.csv") & ",/pet=" & F("out.csv"))
-        Assert.Equal(Timbrature, File.ReadAllLines(F("out.csv")))
+        Assert.Equal(righe, File.ReadAllLines(F("out.csv")))
     End Sub
 
     <Fact>

@@ -369,9 +369,8 @@ escid:
 
                         If arrayCampo.Length >= 1 Then CT.Dispositivo = Convert.ToInt16(arrayCampo(0))
                         If arrayCampo.Length >= 2 Then CT.InOut = Convert.ToInt16(arrayCampo(1))
-                        ' Convert.ToInt16 limits CardID to 32767 here; a larger value throws and
-                        ' the line is dropped.
-                        If arrayCampo.Length >= 3 Then CT.CardID = Convert.ToInt16(arrayCampo(2))
+                        ' CardID is read as the Integer it is, up to the 10 digits the export writes.
+                        If arrayCampo.Length >= 3 Then CT.CardID = Convert.ToInt32(arrayCampo(2))
                         If arrayCampo.Length >= 4 Then CT.Nome = arrayCampo(3)
                         If arrayCampo.Length >= 5 Then CT.Data = Convert.ToDateTime(arrayCampo(4))
                         If arrayCampo.Length >= 6 Then CT.ora = arrayCampo(5)
