@@ -159,12 +159,14 @@ Public Class FileTests
         File.WriteAllText(Path.Combine(Bin, "_cytaVan.xml"),
             "<NewDataSet><Opzioni><Opz000>0</Opz000><Opz001>0</Opz001><Opz002>0</Opz002><Opz003>0</Opz003>" &
             "<Opz004>1</Opz004><Opz005>,</Opz005><Opz006>1</Opz006></Opzioni></NewDataSet>")
-        Scrivi("in.csv", Timbrature)
+        ' Per prima una timbratura senza ID (0): va nel foglio di chi non è in anagrafica.
+        Scrivi("in.csv", {"0001,1,0000000000,,15/12/2026,07:00:00,000035"}.Concat(Timbrature).ToArray)
         Scrivi("u.csv", Collaboratori)
         Esegui("/uit=" & F("u.csv") & ",/pit=" & F("in.csv") & ",/pee=" & F("out.xls"))
         Using fs As New FileStream(F("out.xls"), FileMode.Open, FileAccess.Read)
             Dim libro As New HSSFWorkbook(fs)
-            Assert.Equal(2, libro.NumberOfSheets)
+            Assert.Equal(3, libro.NumberOfSheets)
+            Assert.Equal("0000", libro.GetSheet("Utenti non anagrafati").GetRow(1).GetCell(4).StringCellValue)
             Dim mario = libro.GetSheet("(7) ROSSI MARIO")
             Assert.Equal("Progressivo", mario.GetRow(0).GetCell(0).StringCellValue)
             Assert.Equal("12:30:00", mario.GetRow(2).GetCell(3).StringCellValue)

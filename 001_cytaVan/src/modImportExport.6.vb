@@ -317,7 +317,7 @@ Partial Module modImportExport
             Dim FoglioProgressivo As Integer = 0
             Dim RigaProgressivo As Integer = 0
             Dim FoglioUtenteNonAnagrafico As Integer = -1
-            Dim UtentePrecedente As Integer = 0
+            Dim UtentePrecedente As Integer = -1
             Dim RigaPrecedente As Integer = 0
             Dim UtenteLetto As Integer = 0
 
