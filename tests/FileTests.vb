@@ -349,11 +349,18 @@ Public Class FileTests
         mp.Close()
         timbrate.Clear()
         utenti.Clear()
-        ' All'avvio, con le opzioni di caricamento, Main fa questo.
-        UtentiDisponibili_Carica()
-        _importXML(Global.cytaVan.My.MyProject.Forms.MenuPrincipale.Presenze, Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"))
+        ' Riavvio come in Main: configurazione, caricamenti che le opzioni chiedono, finestra.
+        ConfigurazioneIniziale()
+        Programma.Opzioni.flag_Presenze_CaricaAvvio = 1
+        Dim nuova = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        If Programma.Opzioni.flag_Collaboratori_CaricaAvvio = 1 Then UtentiDisponibili_Carica()
+        _importXML(nuova.Presenze, Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"))
+        nuova.Show()
         Assert.Equal(prima, Elenco())
         Assert.Equal({"ROSSI MARIO|42|1234", "VERDI ANNA|43|"}, utenti.Select(Function(c) c.UserName & "|" & c.CardID & "|" & c.Password))
+        Assert.Equal("VERDI ANNA", nuova.Presenze.GetText(6, 3))
+        Assert.Equal("VERDI ANNA", nuova.Collaboratori.GetText(2, 2))
+        nuova.Close()
     End Sub
 
 End Class
