@@ -366,7 +366,7 @@ Partial Class MenuPrincipale
         '
         Me.cmbDispositivi.Caption = "Dispositivo"
         Me.cmbDispositivi.Edit = Me.RepositoryItemComboBox2
-        Me.cmbDispositivi.EditWidth = 180
+        Me.cmbDispositivi.EditWidth = 220
         Me.cmbDispositivi.Name = "cmbDispositivi"
         '
         'RepositoryItemComboBox2
