@@ -348,7 +348,7 @@ Module base
 
     Public PercorsoBuffer As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_reg_ko.txt")
     Public PercorsoLogFolder As String = System.IO.Path.Combine(Application.StartupPath, "log")
-    Public PercorsoLogFile As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_reg_ko.txt")
+    Public PercorsoLogFile As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "file_log.txt")
     Public ScritturaLogInCorso As Boolean = False
     Public loginRichiesto As Boolean = False
 
@@ -674,23 +674,23 @@ Module base
                             filtroPresenze = Trova_Filtro_DataOra(Campi(i))
                         Case "/sdo"
                             CommandLine = True
-                            ImpostaDataOra(Trova_DataOra(Campi(i)), numLp)
+                            ImpostaDataOra(Trova_DataOra(Campi(i)), Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numLp))
                         Case "/usr"
                             CommandLine = True
-                            Utenti_Leggi(numLp)
+                            Utenti_Leggi(Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numLp))
                         Case "/usw"
                             CommandLine = True
-                            Utenti_Scrivi(numLp)
+                            Utenti_Scrivi(Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numLp))
                         Case "/uet"
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
                             GrigliaBase.name = "collaboratori"
-                            _utenti_exportTXT(NomeFile)
+                            utenti_exportTXT(GrigliaBase, NomeFile)
                         Case "/uit"
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
                             GrigliaBase.name = "collaboratori"
-                            _utenti_importTXT(NomeFile)
+                            utenti_importTXT(GrigliaBase, NomeFile)
                         Case "/uic" 'import utenti da web service
                             CommandLine = True
                             utenti_importCLOUD()
