@@ -160,12 +160,12 @@ Partial Class MenuPrincipale
         '
         'btnRecPresenze_ImportaDispositivo
         '
-        Me.btnRecPresenze_ImportaDispositivo.Caption = "Leggi timbrate dal dispositivo"
+        Me.btnRecPresenze_ImportaDispositivo.Caption = "Leggi timbrate"
         Me.btnRecPresenze_ImportaDispositivo.Name = "btnRecPresenze_ImportaDispositivo"
         '
         'btnRecPresenze_Esporta
         '
-        Me.btnRecPresenze_Esporta.Caption = "Esporta timbrate su file"
+        Me.btnRecPresenze_Esporta.Caption = "Esporta su file"
         Me.btnRecPresenze_Esporta.ItemLinks.Add(Me.btnPresenze_SaveTXT)
         Me.btnRecPresenze_Esporta.ItemLinks.Add(Me.btnPresenze_SaveTXT2)
         Me.btnRecPresenze_Esporta.ItemLinks.Add(Me.btnPresenze_SaveXML)
@@ -200,17 +200,17 @@ Partial Class MenuPrincipale
         '
         'checkNuovi
         '
-        Me.checkNuovi.Caption = "Solo timbrate nuove"
+        Me.checkNuovi.Caption = "Solo nuove"
         Me.checkNuovi.Name = "checkNuovi"
         '
         'checkRicalcolaTotali
         '
-        Me.checkRicalcolaTotali.Caption = "Ricalcola i totali giornalieri"
+        Me.checkRicalcolaTotali.Caption = "Ricalcola totali"
         Me.checkRicalcolaTotali.Name = "checkRicalcolaTotali"
         '
         'btnRecPresenze_ImportaFile
         '
-        Me.btnRecPresenze_ImportaFile.Caption = "Importa timbrate da file"
+        Me.btnRecPresenze_ImportaFile.Caption = "Importa da file"
         Me.btnRecPresenze_ImportaFile.ItemLinks.Add(Me.btnPresenze_OpenTXT)
         Me.btnRecPresenze_ImportaFile.ItemLinks.Add(Me.btnPresenze_OpenTXT2)
         Me.btnRecPresenze_ImportaFile.ItemLinks.Add(Me.btnPresenze_OpenXML)
@@ -244,27 +244,27 @@ Partial Class MenuPrincipale
         '
         'btnRecPresenze_EsportaCloud
         '
-        Me.btnRecPresenze_EsportaCloud.Caption = "Invia timbrate al Cloud"
+        Me.btnRecPresenze_EsportaCloud.Caption = "Invia al Cloud"
         Me.btnRecPresenze_EsportaCloud.Name = "btnRecPresenze_EsportaCloud"
         '
         'btnUser_Importa
         '
-        Me.btnUser_Importa.Caption = "Leggi utenti dal dispositivo"
+        Me.btnUser_Importa.Caption = "Leggi utenti"
         Me.btnUser_Importa.Name = "btnUser_Importa"
         '
         'btnUser_SendToDevice
         '
-        Me.btnUser_SendToDevice.Caption = "Invia utenti al dispositivo"
+        Me.btnUser_SendToDevice.Caption = "Invia utenti"
         Me.btnUser_SendToDevice.Name = "btnUser_SendToDevice"
         '
         'btnUser_Register
         '
-        Me.btnUser_Register.Caption = "Salva elenco utenti"
+        Me.btnUser_Register.Caption = "Salva elenco"
         Me.btnUser_Register.Name = "btnUser_Register"
         '
         'BarSubItem3
         '
-        Me.BarSubItem3.Caption = "Importa utenti da file"
+        Me.BarSubItem3.Caption = "Importa da file"
         Me.BarSubItem3.ItemLinks.Add(Me.btnUser_OpenTXT)
         Me.BarSubItem3.ItemLinks.Add(Me.btnUser_OpenXML)
         Me.BarSubItem3.ItemLinks.Add(Me.btnUser_OpenXLS)
@@ -287,7 +287,7 @@ Partial Class MenuPrincipale
         '
         'BarSubItem4
         '
-        Me.BarSubItem4.Caption = "Esporta utenti su file"
+        Me.BarSubItem4.Caption = "Esporta su file"
         Me.BarSubItem4.ItemLinks.Add(Me.btnUser_SaveTXT)
         Me.BarSubItem4.ItemLinks.Add(Me.btnUser_SaveXML)
         Me.BarSubItem4.ItemLinks.Add(Me.btnUser_SaveXLS)
@@ -310,12 +310,12 @@ Partial Class MenuPrincipale
         '
         'btnUser_ImportaCloud
         '
-        Me.btnUser_ImportaCloud.Caption = "Importa utenti dal Cloud"
+        Me.btnUser_ImportaCloud.Caption = "Importa dal Cloud"
         Me.btnUser_ImportaCloud.Name = "btnUser_ImportaCloud"
         '
         'btnUser_EsportaCloud
         '
-        Me.btnUser_EsportaCloud.Caption = "Invia utenti al Cloud"
+        Me.btnUser_EsportaCloud.Caption = "Invia al Cloud"
         Me.btnUser_EsportaCloud.Name = "btnUser_EsportaCloud"
         '
         'btnUser_EsportaCloudTest
@@ -331,7 +331,7 @@ Partial Class MenuPrincipale
         '
         'btnRiepilogo_Exporta
         '
-        Me.btnRiepilogo_Exporta.Caption = "Esporta riepilogo su file"
+        Me.btnRiepilogo_Exporta.Caption = "Esporta su file"
         Me.btnRiepilogo_Exporta.ItemLinks.Add(Me.btnRiepilogo_SaveCSV)
         Me.btnRiepilogo_Exporta.ItemLinks.Add(Me.btnRiepilogo_SaveXML)
         Me.btnRiepilogo_Exporta.ItemLinks.Add(Me.btnRiepilogo_SalveXLS)
@@ -393,7 +393,7 @@ Partial Class MenuPrincipale
         '
         Me.daData.Caption = "Dal"
         Me.daData.Edit = Me.RepositoryItemDateEdit1
-        Me.daData.EditWidth = 100
+        Me.daData.EditWidth = 110
         Me.daData.Name = "daData"
         Me.daData.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
         '
@@ -405,7 +405,7 @@ Partial Class MenuPrincipale
         '
         Me.aData.Caption = "Al"
         Me.aData.Edit = Me.RepositoryItemDateEdit2
-        Me.aData.EditWidth = 100
+        Me.aData.EditWidth = 110
         Me.aData.Name = "aData"
         Me.aData.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
         '
