@@ -79,6 +79,7 @@ Namespace FarPoint.Win.Spread
 
     Public Class FpSpread
         Inherits Control
+        Implements System.ComponentModel.ISupportInitialize
 
         Public Event CellClick(ByVal sender As Object, ByVal e As CellClickEventArgs)
         Public Event ComboSelChange(ByVal sender As Object, ByVal e As EditorNotifyEventArgs)
@@ -88,6 +89,11 @@ Namespace FarPoint.Win.Spread
         Public Event RowHeightChanged(ByVal sender As Object, ByVal e As EventArgs)
 
         Private WithEvents _vista As New DataGridView
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         Private WithEvents _foglio As SheetView
         Private _indiceAttivo As Integer = 0
         Private _inSincronia As Boolean

@@ -11,6 +11,11 @@ End Namespace
 Namespace FarPoint.Win.Spread
 
     Public Class SheetView
+        Implements System.ComponentModel.ISupportInitialize
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
         ' Raised on any change of the sheet; FpSpread redraws (Livello 0 values, 1 columns, 2 rows and columns).
         Friend Event Cambiato(ByVal sender As SheetView, ByVal Livello As Integer)
 
