@@ -773,6 +773,7 @@ Module base
                         End If
                     Loop
                 Catch ex As Exception
+                    entraNelProgramma = False
                 End Try
                 'fine check serial
                 MenuPrincipale.DebugStatus.Visibility = If(_DebugMode And CommandLine = False, BarItemVisibility.Always, BarItemVisibility.Never)
