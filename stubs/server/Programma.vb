@@ -2,8 +2,8 @@
 ' the activation/licence server on http://localhost:50518/api/ak (ServerLicenze, always refuses) and
 ' the cloud service on https://localhost:44399/api/ak (ServerCloud). One small HTTP/1.1 server on
 ' TcpListener: a connection whose first byte is a TLS handshake is served through SslStream with a
-' self-signed "localhost" certificate made by openssl at the first start (and trusted for the current
-' user's Mono, since the program sets no certificate callback), any other as plain http.
+' self-signed "localhost" certificate made by openssl at the first start (kept per user and trusted
+' for the user's Mono, since the program sets no certificate callback), any other as plain http.
 ' Usage: mono server.exe [--dati <cartella>]   (default: the folder "dati" next to server.exe)
 Imports System.Net
 Imports System.Net.Security
@@ -27,42 +27,47 @@ Public Module Programma
         Next
         Directory.CreateDirectory(CartellaDati)
         Try
-            Certificato = CaricaCertificato()
-            Dim ascoltatori As New List(Of TcpListener)
+            ' Ports first: a second server (ports taken) stops here, before touching the certificate.
+            Dim ascoltatori As New List(Of KeyValuePair(Of TcpListener, Integer))
             For Each porta As Integer In {PortaLicenze, PortaCloud}
                 For Each indirizzo As IPAddress In {IPAddress.Loopback, IPAddress.IPv6Loopback}
                     Dim ascoltatore As New TcpListener(indirizzo, porta)
                     Try
                         ascoltatore.Start()
-                    Catch ex As SocketException
-                        If indirizzo Is IPAddress.Loopback Then Throw
+                    Catch ex As SocketException When indirizzo Is IPAddress.IPv6Loopback AndAlso ex.SocketErrorCode <> SocketError.AddressAlreadyInUse
                         Continue For ' niente IPv6 su questa macchina
                     End Try
-                    ascoltatori.Add(ascoltatore)
-                    Dim filo As New Thread(Sub() Ascolta(ascoltatore, porta))
-                    filo.IsBackground = True
-                    filo.Start()
+                    ascoltatori.Add(New KeyValuePair(Of TcpListener, Integer)(ascoltatore, porta))
                 Next
+            Next
+            Certificato = CaricaCertificato()
+            For Each a As KeyValuePair(Of TcpListener, Integer) In ascoltatori
+                Dim filo As New Thread(Sub() Ascolta(a.Key, a.Value))
+                filo.IsBackground = True
+                filo.Start()
             Next
         Catch ex As Exception
             Console.Error.WriteLine("Avvio non riuscito: " & ex.Message)
             Return 1
         End Try
         Console.WriteLine("In ascolto: http://localhost:{0}/api/ak (licenze), https://localhost:{1}/api/ak (cloud); dati in {2}", PortaLicenze, PortaCloud, CartellaDati)
-        Console.WriteLine("Certificato (fidato per questo utente di Mono): {0}", Path.Combine(CartellaDati, "localhost.pem"))
+        Console.WriteLine("Certificato (fidato per questo utente di Mono): {0}", Certificato.Subject)
         Thread.Sleep(Timeout.Infinite)
         Return 0
     End Function
 
-    ''' <summary>Loads the self-signed localhost certificate from the data folder, making it with
-    ''' openssl the first time, and puts it among the current user's Mono trusted roots
+    ''' <summary>Loads the self-signed localhost certificate, kept once per user in
+    ''' ~/.config/cytaVan-server (so every copy of this server on the machine serves the same one),
+    ''' making it with openssl the first time, and puts it among the current user's Mono trusted roots
     ''' (~/.config/.mono/new-certs/Trust/(subject hash).0, the store Mono's TLS checks): the program
     ''' sets no certificate callback, so it accepts https://localhost:44399 only once trusted.</summary>
     Private Function CaricaCertificato() As X509Certificate2
-        Dim pfx As String = Path.Combine(CartellaDati, "localhost.pfx")
-        Dim pem As String = Path.Combine(CartellaDati, "localhost.pem")
+        Dim cartella As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "cytaVan-server")
+        Dim pfx As String = Path.Combine(cartella, "localhost.pfx")
+        Dim pem As String = Path.Combine(cartella, "localhost.pem")
         If Not File.Exists(pfx) Then
-            Dim chiave As String = Path.Combine(CartellaDati, "localhost.key")
+            Directory.CreateDirectory(cartella)
+            Dim chiave As String = Path.Combine(cartella, "localhost.key")
             Openssl(String.Format("req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=localhost -addext subjectAltName=DNS:localhost -keyout ""{0}"" -out ""{1}""", chiave, pem))
             Openssl(String.Format("pkcs12 -export -in ""{0}"" -inkey ""{1}"" -out ""{2}"" -passout pass:server -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1", pem, chiave, pfx))
         End If
