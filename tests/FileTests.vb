@@ -196,6 +196,7 @@ Public Class FileTests
         Private WithEvents _Orologio As New System.Windows.Forms.Timer With {.Interval = 100}
         Private ReadOnly _File As Queue(Of String)
         Public ReadOnly Messaggi As New List(Of String)
+        Private _Risposta As Form
 
         Public Sub New(ParamArray nomiFile As String())
             _File = New Queue(Of String)(nomiFile)
@@ -203,15 +204,22 @@ Public Class FileTests
         End Sub
 
         Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
+            If _Risposta IsNot Nothing AndAlso Not _Risposta.Visible Then _Risposta = Nothing
             For Each finestra In Application.OpenForms.Cast(Of Form).ToList
                 Select Case finestra.GetType.Name
                     Case "DialogForm"
+                        If finestra Is _Risposta Then Continue For
+                        _Risposta = finestra
                         Dim tutti = Controlli(finestra).ToList
                         tutti.Last(Function(c) c.GetType Is GetType(ComboBox)).Text = _File.Dequeue
-                        tutti.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                        ' Clicked after this tick returns, so the next tick can still answer a message box the dialog opens.
+                        Dim pulsante = tutti.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open")
+                        finestra.BeginInvoke(New MethodInvoker(AddressOf pulsante.PerformClick))
                     Case "MessageBoxForm"
                         Messaggi.Add(CStr(finestra.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(finestra)))
                         finestra.Close()
+                        ' A refused name leaves the file dialog open: cancel it, so the test fails instead of waiting.
+                        If _Risposta IsNot Nothing Then _Risposta.Close()
                 End Select
             Next
         End Sub
