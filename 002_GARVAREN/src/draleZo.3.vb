@@ -413,10 +413,11 @@ Partial Public Class draleZo
         If txtTesto.Multiline = False Then
             ' Single-line height is the textbox bottom plus 5, never below 21. For example, a
             ' 13-pixel textbox at top 2 gives 20, which is raised to 21. Setting Height raises
-            ' Resize again, but the second pass computes the same height.
+            ' Resize again, but the second pass computes the same height. Docked Fill/Left/Right, the
+            ' parent sets the height: setting it here too would resize back and forth without end.
             _Height = txtTesto.Height + txtTesto.Top + 5
             If _Height < 21 Then _Height = 21
-            Me.Height = _Height
+            If Me.Dock <> DockStyle.Fill AndAlso Me.Dock <> DockStyle.Left AndAlso Me.Dock <> DockStyle.Right Then Me.Height = _Height
         End If
         _Label_Formatta()
     End Sub
