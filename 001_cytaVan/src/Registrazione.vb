@@ -137,6 +137,9 @@ Partial Public Class Registrazione
     Private Sub btnGuidaInLinea_Click(sender As Object, e As EventArgs) Handles btnGuidaInLinea.Click
         BrowserInternet_Apri("https://www.helpdesk.example/knowledge-base/registrazione-dispositivi/")
     End Sub
+    Private Sub Azienda_Load(sender As Object, e As EventArgs) Handles Azienda.Load
+
+    End Sub
     Private Sub Azienda_PIVA_Load(sender As Object, e As EventArgs) Handles Azienda_PIVA.Load
 
     End Sub
@@ -230,6 +233,20 @@ Partial Public Class Registrazione
             CheckFormVisibility()
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The dealer-name panel follows the purchase type (CheckFormVisibility shows it for index 2).
+    ''' </summary>
+    Private Sub Acquisto_Tipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Acquisto_Tipo.SelectedIndexChanged
+        Try
+            CheckFormVisibility()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub Panel1_Paint(sender As Object, e As PaintEventArgs) Handles Panel1.Paint
+
     End Sub
 
     Private Sub Azienda_Password_TextChanged(sender As Object, e As EventArgs) Handles Azienda_Password.TextChanged, Azienda_PasswordConferma.TextChanged
