@@ -132,6 +132,8 @@ Public Class RegistrazioneTests
 
     <Fact>
     Public Sub Email_SenzaChiocciolaCancellaIlCampo()
+        Digita(_Dialogo.Azienda_Email, "mario@esempio.it")
+        Assert.Equal("mario@esempio.it", _Dialogo.Azienda_Email.Text)
         Digita(_Dialogo.Azienda_Email, "mario.esempio.it")
         Assert.Equal("", _Dialogo.Azienda_Email.Text)
     End Sub
