@@ -616,6 +616,7 @@ Partial Module modImportExport
                                         ' record looks like
                                         ' "0007~0~0000012345~<yyyy-MM-dd>~08:30~000001".
                                         exportString &= $"{If(exportString.Length > 0, "⌂", "")}{sentOkString}"
+                                        sentOkCount += 1
 
 
                                     End If
@@ -637,14 +638,14 @@ Partial Module modImportExport
 
                             logVisualizza($"Scrittura presenze completata{vbNewLine}Record inviati con successo: {sentOkCount}{vbNewLine}Numero totale di record: {timbrate.Count}")
 
+                            ' The payload is the UTF-8 bytes of exportString and is sent under the
+                            ' same name as the local copy in Cloud\Send. The local file is not what
+                            ' gets uploaded.
+                            FileUpload(fileName, System.Text.Encoding.UTF8.GetBytes(exportString))
+
                         Else
                             logVisualizza("Tabelle non configurate correttamente")
                         End If
-
-                        ' The payload is the UTF-8 bytes of exportString and is sent under the
-                        ' same name as the local copy in Cloud\Send. The local file is not what
-                        ' gets uploaded.
-                        FileUpload(fileName, System.Text.Encoding.UTF8.GetBytes(exportString))
 
                         logVisualizza("Elaborazione cartellini presenze completata")
 
