@@ -167,4 +167,74 @@ Public Class CloudTests
             CommandLine = False
         End Try
     End Sub
+
+    ''' <summary>Risponde Sì (o OK) ai messaggi della finestra e ne tiene il testo.</summary>
+    Private Class Risposte
+        Implements IDisposable
+        Private WithEvents _Orologio As New System.Windows.Forms.Timer With {.Interval = 100}
+        Public ReadOnly Messaggi As New List(Of String)
+
+        Public Sub New()
+            _Orologio.Start()
+        End Sub
+
+        Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
+            For Each finestra In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
+                Messaggi.Add(CStr(finestra.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(finestra)))
+                Dim si = finestra.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.Text.Replace("&", "") = "Yes")
+                If si IsNot Nothing Then si.PerformClick() Else finestra.Close()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _Orologio.Dispose()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub Finestra_PaginaCloudEPulsanti()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        Dim bv = Global.cytaVan.My.MyProject.Forms.backstageView_info
+        _URICLOUD = "https://localhost:44399/api/ak"
+        Using r As New Risposte
+            RegistrazioneAzienda.listaDispositivi = New List(Of ipsDevice)
+            ConfigurazioneIniziale()
+            utenti_importTXT(mp.Collaboratori, F("u.csv"))
+            presenze_importTXT(mp.Presenze, F("p.csv"))
+            mp.Show()
+            ' File > Cloud: codici dell'azienda, poi Registra.
+            mp.RibbonMenu.ShowApplicationButtonContentControl()
+            bv.BackStageControl.SelectedTab = bv.bvtCloud
+            bv.Cloud_CodiceAzienda.Text = _Codice
+            bv.Cloud_CodiceCliente.Value = 5
+            bv.Cloud_PIVA.Text = PIVA
+            ' Contratto scaduto: gruppi cloud disabilitati, nessun invio.
+            bv.btnCloud_Registra.PerformClick()
+            ' Il pannello informazioni si ricarica quando la finestra torna attiva (Activated).
+            mp.Lista_CaricaInfo()
+            Assert.Contains("Cod. Azienda:" & _Codice, mp.Lista.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.Contains("Servizio Attivo: No", mp.Lista.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.False(mp.grpCloud_Utenti.Enabled)
+            mp.btnUser_EsportaCloud.PerformClick()
+            Assert.False(File.Exists(Path.Combine(_Server.Dati, "utenti_" & _Codice & ".txt")))
+            ' Pagato: la registrazione lo rileva e i gruppi si abilitano.
+            _Server.Controllo(String.Format("paga|{0}|{1}", _Codice, PIVA))
+            bv.btnCloud_Registra.PerformClick()
+            mp.Lista_CaricaInfo()
+            Assert.Contains("Servizio Attivo: Si", mp.Lista.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.True(mp.grpCloud_Utenti.Enabled AndAlso mp.grpCloud_Timbrate.Enabled)
+            bv.btnCloud_Test.PerformClick()
+            Assert.Contains("Ragione Sociale: Ditta di prova", bv.listaCloud.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            mp.btnUser_EsportaCloud.PerformClick()
+            Assert.Equal(2, File.ReadAllLines(Path.Combine(_Server.Dati, "utenti_" & _Codice & ".txt")).Length)
+            mp.btnRecPresenze_EsportaCloud.PerformClick()
+            Assert.Equal({Inviate}, Ricevute())
+            mp.btnUser_ImportaCloud.PerformClick()
+            Assert.Equal("VERDI ANNA", mp.Collaboratori.GetText(2, 2))
+            bv.btnCloud_CancellaRegistrazione.PerformClick()
+            Assert.Equal("", Programma.DatiCloud.CodiceAzienda)
+            mp.RibbonMenu.HideApplicationButtonContentControl()
+            mp.Close()
+        End Using
+    End Sub
 End Class
