@@ -302,7 +302,12 @@ Namespace FarPoint.Win.Spread
         End Sub
 
         Private Sub _vista_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles _vista.CellMouseClick
-            RaiseEvent CellClick(Me, New CellClickEventArgs(e.RowIndex, e.ColumnIndex, e.RowIndex < 0))
+            If e.RowIndex >= 0 Then RaiseEvent CellClick(Me, New CellClickEventArgs(e.RowIndex, e.ColumnIndex, False))
+        End Sub
+
+        ' A header click (Mono's view raises only this one for it, not CellMouseClick).
+        Private Sub _vista_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles _vista.ColumnHeaderMouseClick
+            RaiseEvent CellClick(Me, New CellClickEventArgs(-1, e.ColumnIndex, True))
         End Sub
 
         Private Sub _vista_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles _vista.CellContentClick

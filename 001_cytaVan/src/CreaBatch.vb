@@ -394,11 +394,12 @@ Public Class CreaBatch
         Select Case cmbArchivio.SelectedIndex
             Case 0 ' Utenti
                 ' The /NLP switch is written first for both archives, whatever origin was chosen.
-                ' Index 0 gives the bare switch; any other index n gives /NLP=n.
-                If cmbO_Dispositivo.SelectedIndex = 0 Then
+                ' Index 0 (or none) gives the bare switch; entry n gives /NLP= the number of the
+                ' n-th configured device, the number the program's /NLP looks for.
+                If cmbO_Dispositivo.SelectedIndex <= 0 Then
                     ElencoComandi.Add("/NLP")
                 Else
-                    ElencoComandi.Add("/NLP=" & cmbO_Dispositivo.SelectedIndex.ToString)
+                    ElencoComandi.Add("/NLP=" & Programma.Dispositivi(cmbO_Dispositivo.SelectedIndex - 1).NumeroDispositivo.ToString)
                 End If
 
                 Select Case cmbOrigine.SelectedIndex
@@ -439,10 +440,10 @@ Public Class CreaBatch
                         ElencoComandi.Add("/UEC")
                 End Select
             Case 1 ' Presenze
-                If cmbO_Dispositivo.SelectedIndex = 0 Then
+                If cmbO_Dispositivo.SelectedIndex <= 0 Then
                     ElencoComandi.Add("/NLP")
                 Else
-                    ElencoComandi.Add("/NLP=" & cmbO_Dispositivo.SelectedIndex.ToString)
+                    ElencoComandi.Add("/NLP=" & Programma.Dispositivi(cmbO_Dispositivo.SelectedIndex - 1).NumeroDispositivo.ToString)
                 End If
 
                 Select Case cmbOrigine.SelectedIndex
