@@ -31,6 +31,12 @@ Public Class FileTests
         "000007,ROSSI MARIO,42,1234,0,1,0",
         "000009,VERDI ANNA,43,,0,1,1"}
 
+    ' Tiene questo processo sul display di Xvfb tra un lancio del programma e l'altro: Xvfb si
+    ' azzera, e rifiuta i nuovi client, ogni volta che il suo ultimo client se ne va.
+    Shared Sub New()
+        Application.DoEvents()
+    End Sub
+
     Public Sub New()
         Directory.CreateDirectory(_Cartella)
         Thread.CurrentThread.CurrentCulture = New CultureInfo("it-IT")
@@ -72,6 +78,7 @@ Public Class FileTests
     Private Sub CaricaTimbrature()
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
         RegistrazioneAzienda.listaDispositivi = New List(Of ipsDevice)
+        FiltroUtente = -1
         ConfigurazioneIniziale()
         ' Opzione "foglio per operatore": il file XLS lo scrive il foglio di lavoro (quello via OleDb
         ' chiede un componente di Windows).
@@ -82,9 +89,11 @@ Public Class FileTests
 
     <Fact>
     Public Sub RigaComando_PresenzeCSV_EntranoEdEsconoUguali()
-        Scrivi("in.csv", Timbrature)
+        ' Anche un ID oltre 32767: il tracciato ne ha 10 cifre.
+        Dim righe = Timbrature.Concat({"0003,1,0000040000,NERI LUCA,15/12/2026,10:00:00,000034"}).ToArray
+        Scrivi("in.csv", righe)
         Esegui("/pit=" & F("in.csv") & ",/pet=" & F("out.csv"))
-        Assert.Equal(Timbrature, File.ReadAllLines(F("out.csv")))
+        Assert.Equal(righe, File.ReadAllLines(F("out.csv")))
     End Sub
 
     <Fact>
@@ -133,15 +142,15 @@ Public Class FileTests
         File.WriteAllText(Path.Combine(Bin, "_cytaVan_Config.xml"),
             "<?xml version=""1.0"" encoding=""UTF-8"" standalone=""yes""?><Tracciati>" &
             "<Tracciato Codice=""T1"" Nome=""Prova""><Configurazione Formato=""0"" LarghezzaFissa=""0"">" &
-            "dd/MM/yyyy;HH:mm:ss;r;RRR;n;NNN;i;IIIIII;v;VV;p;PPP</Configurazione>" &
+            "dd/MM/yyyy;HH:mm:ss;d;H;r;RRR;n;NNN;i;IIIIII;v;VV;p;PPP</Configurazione>" &
             "<Separatori Campo="";"" Data=""/"" Ora="":"" Decimali="","" Migliaia="".""/>" &
             "<Valori><Verso Ingresso_01=""E"" Ingresso_02=""E2"" Uscita_01=""U"" Uscita_02=""U2""/>" &
             "<Timbrata Badge=""3"" Impronta=""1"" Password=""2""/></Valori></Tracciato></Tracciati>")
         Scrivi("in.csv", Timbrature)
         Esegui("/pit=" & F("in.csv") & ",/pep=T1|" & F("out.txt"))
-        Assert.Equal({"15/12/2026;08:00:00;1;001;ROSSI MARIO;ROS;7;000007;E;E ;1;001;",
-                      "15/12/2026;12:30:00;1;001;ROSSI MARIO;ROS;7;000007;U;U ;1;001;",
-                      "15/12/2026;09:15:00;2;002;VERDI ANNA;VER;9;000009;E2;E2;3;003;"}, File.ReadAllLines(F("out.txt")))
+        Assert.Equal({"15/12/2026;08:00:00;15;8;1;001;ROSSI MARIO;ROS;7;000007;E;E ;1;001;",
+                      "15/12/2026;12:30:00;15;12;1;001;ROSSI MARIO;ROS;7;000007;U;U ;1;001;",
+                      "15/12/2026;09:15:00;15;9;2;002;VERDI ANNA;VER;9;000009;E2;E2;3;003;"}, File.ReadAllLines(F("out.txt")))
     End Sub
 
     <Fact>
@@ -150,16 +159,18 @@ Public Class FileTests
         File.WriteAllText(Path.Combine(Bin, "_cytaVan.xml"),
             "<NewDataSet><Opzioni><Opz000>0</Opz000><Opz001>0</Opz001><Opz002>0</Opz002><Opz003>0</Opz003>" &
             "<Opz004>1</Opz004><Opz005>,</Opz005><Opz006>1</Opz006></Opzioni></NewDataSet>")
-        Scrivi("in.csv", Timbrature)
+        ' Per prima una timbratura senza ID (0): va nel foglio di chi non è in anagrafica.
+        Scrivi("in.csv", {"0001,1,0000000000,,15/12/2026,07:00:00,000035"}.Concat(Timbrature).ToArray)
         Scrivi("u.csv", Collaboratori)
         Esegui("/uit=" & F("u.csv") & ",/pit=" & F("in.csv") & ",/pee=" & F("out.xls"))
         Using fs As New FileStream(F("out.xls"), FileMode.Open, FileAccess.Read)
             Dim libro As New HSSFWorkbook(fs)
-            Assert.Equal(2, libro.NumberOfSheets)
+            Assert.Equal(3, libro.NumberOfSheets)
+            Assert.Equal("0000", libro.GetSheet("Utenti non anagrafati").GetRow(1).GetCell(4).StringCellValue)
             Dim mario = libro.GetSheet("(7) ROSSI MARIO")
             Assert.Equal("Progressivo", mario.GetRow(0).GetCell(0).StringCellValue)
             Assert.Equal("12:30:00", mario.GetRow(2).GetCell(3).StringCellValue)
-            Assert.Equal(1, mario.LastRowNum - 1)
+            Assert.Equal(2, mario.LastRowNum)
             Assert.Equal("VERDI ANNA", libro.GetSheet("(9) VERDI ANNA").GetRow(1).GetCell(5).StringCellValue)
         End Using
     End Sub
@@ -185,6 +196,7 @@ Public Class FileTests
         Private WithEvents _Orologio As New System.Windows.Forms.Timer With {.Interval = 100}
         Private ReadOnly _File As Queue(Of String)
         Public ReadOnly Messaggi As New List(Of String)
+        Private _Risposta As Form
 
         Public Sub New(ParamArray nomiFile As String())
             _File = New Queue(Of String)(nomiFile)
@@ -192,15 +204,22 @@ Public Class FileTests
         End Sub
 
         Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
+            If _Risposta IsNot Nothing AndAlso Not _Risposta.Visible Then _Risposta = Nothing
             For Each finestra In Application.OpenForms.Cast(Of Form).ToList
                 Select Case finestra.GetType.Name
                     Case "DialogForm"
+                        If finestra Is _Risposta Then Continue For
+                        _Risposta = finestra
                         Dim tutti = Controlli(finestra).ToList
                         tutti.Last(Function(c) c.GetType Is GetType(ComboBox)).Text = _File.Dequeue
-                        tutti.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                        ' Clicked after this tick returns, so the next tick can still answer a message box the dialog opens.
+                        Dim pulsante = tutti.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open")
+                        finestra.BeginInvoke(New MethodInvoker(AddressOf pulsante.PerformClick))
                     Case "MessageBoxForm"
                         Messaggi.Add(CStr(finestra.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(finestra)))
                         finestra.Close()
+                        ' A refused name leaves the file dialog open: cancel it, so the test fails instead of waiting.
+                        If _Risposta IsNot Nothing Then _Risposta.Close()
                 End Select
             Next
         End Sub
@@ -270,6 +289,17 @@ Public Class FileTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Finestra_RiepilogoDiUnCollaboratoreDalNomeLungo()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        CaricaTimbrature()
+        ' Filtro "Utente" sulla barra, poi Aggiorna: "ROSSI MARIO" supera i 10 caratteri.
+        mp.cmbUtenti.EditValue = "0007 - ROSSI MARIO"
+        mp.btnRiepilogo_Aggiona.PerformClick()
+        Assert.Equal(1, mp.RiepilogoPresenze.MaxRows)
+        Assert.Equal("4,5", mp.RiepilogoPresenze.GetText(4, 1))
+    End Sub
+
     Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Controlli(k)))
     End Function
@@ -308,6 +338,7 @@ Public Class FileTests
             Assert.Equal("dd/MM/yy HH:mm I N v", bv.Tracciato.Text)
             bv.btnRegistraTracciati.PerformClick()
             Assert.Contains("Codice=""T2""", File.ReadAllText(Path.Combine(Application.StartupPath, "_cytaVan_Config.xml")))
+            mp.RibbonMenu.HideApplicationButtonContentControl()
             Voce(mp, "T2 - Paghe").PerformClick()
             mp.Close()
             Assert.Equal({"Operazione eseguita!", "Operazione completata"}, u.Messaggi)
@@ -326,11 +357,18 @@ Public Class FileTests
         mp.Close()
         timbrate.Clear()
         utenti.Clear()
-        ' All'avvio, con le opzioni di caricamento, Main fa questo.
-        UtentiDisponibili_Carica()
-        _importXML(Global.cytaVan.My.MyProject.Forms.MenuPrincipale.Presenze, Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"))
+        ' Riavvio come in Main: configurazione, caricamenti che le opzioni chiedono, finestra.
+        ConfigurazioneIniziale()
+        Programma.Opzioni.flag_Presenze_CaricaAvvio = 1
+        Dim nuova = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        If Programma.Opzioni.flag_Collaboratori_CaricaAvvio = 1 Then UtentiDisponibili_Carica()
+        _importXML(nuova.Presenze, Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"))
+        nuova.Show()
         Assert.Equal(prima, Elenco())
         Assert.Equal({"ROSSI MARIO|42|1234", "VERDI ANNA|43|"}, utenti.Select(Function(c) c.UserName & "|" & c.CardID & "|" & c.Password))
+        Assert.Equal("VERDI ANNA", nuova.Presenze.GetText(6, 3))
+        Assert.Equal("VERDI ANNA", nuova.Collaboratori.GetText(2, 2))
+        nuova.Close()
     End Sub
 
 End Class
