@@ -35,8 +35,8 @@ Public Class MainWindowTests
         File.WriteAllText(Path.Combine(Bin, "FK_Terminale_3.txt"), Terminale3)
         File.WriteAllText(Path.Combine(Bin, "FK_Terminale_7.txt"), Terminale7)
         ' I terminali registrati (la licenza, qui data dal test) fra cui si configurano i dispositivi.
-        RegistrazioneAzienda.listaDispositivi = {"33333333", "77777777"}.Select(Function(m) New ipsDevice With {.Matricola = m, .Data_ScadenzaGaranzia = #1/1/2030#}).ToList
-        RegistrazioneAzienda.Dispositivi_ComboBox = "33333333" & vbTab & "77777777" & vbTab
+        RegistrazioneAzienda.listaDispositivi = {"33333333", "77777777", "55555555"}.Select(Function(m) New ipsDevice With {.Matricola = m, .Data_ScadenzaGaranzia = #1/1/2030#}).ToList
+        RegistrazioneAzienda.Dispositivi_ComboBox = "33333333" & vbTab & "77777777" & vbTab & "55555555" & vbTab
         utenti.Clear()
         timbrate.Clear()
     End Sub
@@ -199,7 +199,7 @@ Public Class MainWindowTests
         Using r As New Risponditore
             mp.RibbonMenu.ShowApplicationButtonContentControl()
             Premi(bv, "Dispositivi")
-            Assert.Equal({"33333333", "77777777"}, Colonna(bv.Griglia, 1))
+            Assert.Equal({"33333333", "77777777", ""}, Colonna(bv.Griglia, 1))
             ' Il 7 passa all'USB: porta 0 e nessun indirizzo.
             bv.Griglia.SetValue(4, 2, "USB")
             Dim v = Vista(bv.Griglia)
@@ -212,6 +212,8 @@ Public Class MainWindowTests
             bv.Griglia.SetText(6, 1, "10.0.0.3")
             bv.Griglia.SetText(3, 1, "Portineria")
             bv.btnSaveConfig.PerformClick()
+            ' Pagina Informazioni: 3 registrati, 2 configurati.
+            Assert.Equal({"3", "2"}, {bv.lblDispositivi.Text, bv.lblDispositiviConfigurati.Text})
             Premi(bv, "Opzioni")
             bv.flag_Presenze_SalvaUscita.IsOn = True
             bv.opz_CSVChar.Text = ";"

@@ -199,7 +199,7 @@ Partial Public Class backstageView_info
         ' The file is written first. Then the main-menu combo and both combos on this form are
         ' reloaded from the new list.
         Configurazione_ScriviFile()
-        lblDispositivi.Text = Programma.Dispositivi.Count.ToString()
+        lblDispositiviConfigurati.Text = Programma.Dispositivi.Count.ToString()
         cmbDispositivi_Carica(MenuPrincipale.cmbDispositivi)
         cmbDispositivi_Carica(ComboBox1)
         cmbDispositivi_Carica(ComboBox2)
