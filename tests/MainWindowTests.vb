@@ -57,6 +57,8 @@ Public Class MainWindowTests
 
     ''' <summary>La finestra principale come la apre il programma, con gli utenti caricati all'avvio.</summary>
     Private Function Apri(Optional conUtenti As Boolean = False) As MenuPrincipale
+        ' Un backstage nuovo, come all'avvio (un test precedente può averne già caricato le pagine).
+        Global.cytaVan.My.MyProject.Forms.backstageView_info = Nothing
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
         ConfigurazioneIniziale()
         If conUtenti Then
