@@ -782,7 +782,13 @@ trovato:
     ''' is started.
     ''' </summary>
     Public Function BrowserInternet_Apri(_url As String) As Process
-        Return System.Diagnostics.Process.Start(_url)
+        Try
+            Return System.Diagnostics.Process.Start(_url)
+        Catch ex As Exception
+            ' Nessun programma apre il collegamento: se ne mostra l'indirizzo, la finestra resta aperta.
+            msgVisualizza("Impossibile aprire il collegamento " & _url & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, True)
+            Return Nothing
+        End Try
     End Function
 
 End Module
