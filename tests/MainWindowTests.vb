@@ -211,7 +211,7 @@ Public Class MainWindowTests
             ' Una LAN senza indirizzo non passa IP_Valido: nulla è scritto.
             bv.Griglia.SetText(6, 1, "")
             bv.btnSaveConfig.PerformClick()
-            bv.Griglia.SetText(6, 1, "10.0.0.3")
+            bv.Griglia.SetText(6, 1, "127.0.0.2")
             bv.Griglia.SetText(3, 1, "Portineria")
             bv.btnSaveConfig.PerformClick()
             ' Pagina Informazioni: 3 registrati, 2 configurati.
@@ -229,7 +229,7 @@ Public Class MainWindowTests
         mp.Close()
         Programma.Opzioni = Nothing
         Configurazione_Carica()
-        Assert.Equal({"33333333|3|2|10.0.0.3|5005|Portineria", "77777777|7|0||0|Magazzino"},
+        Assert.Equal({"33333333|3|2|127.0.0.2|5005|Portineria", "77777777|7|0||0|Magazzino"},
                      Programma.Dispositivi.Select(Function(d) String.Join("|", d.Matricola, d.NumeroDispositivo, d.TipoConnessione, d.IndirizzoIP, d.Porta, d.Ubicazione)))
         Assert.Equal({1, 1, 0}, {Programma.Opzioni.flag_Presenze_SalvaUscita, Programma.Opzioni.opz_XMLFoglioOperatore, Programma.Opzioni.flag_Presenze_CaricaAvvio})
         Assert.Equal(";", Programma.Opzioni.opz_CSVChar)
