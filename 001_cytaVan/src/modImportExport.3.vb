@@ -79,12 +79,13 @@ Partial Module modImportExport
                         ' next token.
                         Select Case campoDaScrivere.Substring(0, 1)
                             Case "H", "m", "s"
-                                ' The whole token is the format string, so "HH:mm" gives "08:05".
-                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.ora.ToString(campoDaScrivere)
+                                ' The whole token is the format string, so "HH:mm" gives "08:05"; a one-letter
+                                ' token gets "%" so that "H" gives "8" and not a standard .NET format.
+                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.ora.ToString(If(campoDaScrivere.Length = 1, "%", "") & campoDaScrivere)
                                 Scrittura = True
                                 daScrivere = True
                             Case "y", "M", "d"
-                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.Data.ToString(campoDaScrivere)
+                                rigaDaScrivere = rigaDaScrivere & classeTimbrata.Data.ToString(If(campoDaScrivere.Length = 1, "%", "") & campoDaScrivere)
                                 Scrittura = True
                                 daScrivere = True
                             Case "r"
@@ -368,9 +369,8 @@ escid:
 
                         If arrayCampo.Length >= 1 Then CT.Dispositivo = Convert.ToInt16(arrayCampo(0))
                         If arrayCampo.Length >= 2 Then CT.InOut = Convert.ToInt16(arrayCampo(1))
-                        ' Convert.ToInt16 limits CardID to 32767 here; a larger value throws and
-                        ' the line is dropped.
-                        If arrayCampo.Length >= 3 Then CT.CardID = Convert.ToInt16(arrayCampo(2))
+                        ' CardID is read as the Integer it is, up to the 10 digits the export writes.
+                        If arrayCampo.Length >= 3 Then CT.CardID = Convert.ToInt32(arrayCampo(2))
                         If arrayCampo.Length >= 4 Then CT.Nome = arrayCampo(3)
                         If arrayCampo.Length >= 5 Then CT.Data = Convert.ToDateTime(arrayCampo(4))
                         If arrayCampo.Length >= 6 Then CT.ora = arrayCampo(5)
