@@ -25,7 +25,7 @@ Public Class DeviceWindowTests
         Thread.CurrentThread.CurrentCulture = New CultureInfo("it-IT")
         File.WriteAllText(Path.Combine(Application.StartupPath, "_cytaVan.xml"), "<NewDataSet>" & Disp("11111111", 1, "Ingresso") & Disp("22222222", 2, "Magazzino") & "</NewDataSet>")
         File.WriteAllText(Terminale(1), "[INFO]" & vbLf & "Matricola=ABC11111111" & vbLf & "LogLetti=1" & vbLf & "[UTENTI]" & vbLf & "7;0;1;ROSSI MARIO" & vbLf &
-                          "[ENROLL]" & vbLf & "7;11;42" & vbLf & "[LOG]" & vbLf & "7;35;1;2026-12-14 08:00:00" & vbLf & "7;35;2;2026-12-15 17:00:00" & vbLf &
+                          "[ENROLL]" & vbLf & "7;11;42" & vbLf & "7;0;AQIDBA==" & vbLf & "[LOG]" & vbLf & "7;35;1;2026-12-14 08:00:00" & vbLf & "7;35;2;2026-12-15 17:00:00" & vbLf &
                           "[CAMPANELLE]" & vbLf & "Squilli=3" & vbLf & "0;1;08:00" & vbLf & "1;1;12:30" & vbLf)
         File.WriteAllText(Terminale(2), "[INFO]" & vbLf & "Matricola=22222222" & vbLf & "[UTENTI]" & vbLf & "9;1;1;VERDI ANNA" & vbLf &
                           "[ENROLL]" & vbLf & "9;10;4321" & vbLf & "[LOG]" & vbLf & "9;34;1;2026-12-15 09:00:00" & vbLf)
@@ -109,6 +109,16 @@ Public Class DeviceWindowTests
         Dim r = File.ReadAllLines(Terminale(2))
         Assert.Contains("11;1;1;NERI LUCA", r)
         Assert.Contains("11;11;77", r)
+    End Sub
+
+    ' The grid shows only "Sì" for a fingerprint: the users it sends keep the fingerprint data read.
+    <Fact>
+    Public Sub InviaUtenti_LettiDaUnTerminale_PortanoLImpronta()
+        mp.cmbDispositivi.EditValue = mp.RepositoryItemComboBox2.Items(1)
+        mp.btnUser_Importa.PerformClick()
+        mp.cmbDispositivi.EditValue = mp.RepositoryItemComboBox2.Items(2)
+        mp.btnUser_SendToDevice.PerformClick()
+        Assert.Contains("7;0;AQIDBA==", File.ReadAllLines(Terminale(2)))
     End Sub
 
     <Fact>

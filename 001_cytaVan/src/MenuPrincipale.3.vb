@@ -455,6 +455,9 @@ Partial Public Class MenuPrincipale
         Dim Index As Integer
         Dim Valore As String = ""
         Dim nPrivilege As Integer = 0
+        ' The grid has no column for the fingerprint data: it is taken from the list the grid was
+        ' loaded from, so that sending the users writes the fingerprints as well.
+        Dim precedenti As New List(Of ipsUtenti)(utenti)
 
         _User_ClearList()
 
@@ -482,6 +485,8 @@ Partial Public Class MenuPrincipale
                     ' Any text other than "no", in any case, counts as 1, empty included. Enabled
                     ' below follows the same rule.
                     tutente.Impronta = If(Valore.ToLower = "no", 0, 1)
+                    Dim codice As Integer = tutente.EnrollNumber
+                    tutente.Stringa = precedenti.Find(Function(u) u.EnrollNumber = codice).Stringa
 
                     Valore = Collaboratori.GetValue(6, Index)
                     If Valore.ToLower = "no" Then
