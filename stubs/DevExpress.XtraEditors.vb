@@ -32,15 +32,25 @@ Namespace DevExpress.XtraEditors
         Vertical = 3
     End Enum
 
+    ''' <summary>Bordo dei controlli: nessuno resta nessuno, ogni altro è il bordo semplice di WinForms.</summary>
+    Friend Module Bordi
+        Friend Function DaWinForms(ByVal bordo As System.Windows.Forms.BorderStyle) As DevExpress.XtraEditors.Controls.BorderStyles
+            Return If(bordo = System.Windows.Forms.BorderStyle.None, DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, DevExpress.XtraEditors.Controls.BorderStyles.Default)
+        End Function
+        Friend Function AWinForms(ByVal bordo As DevExpress.XtraEditors.Controls.BorderStyles) As System.Windows.Forms.BorderStyle
+            Return If(bordo = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+        End Function
+    End Module
+
     Partial Public Class PanelControl
         Inherits Panel
 
         Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
             Get
-                Return If(MyBase.BorderStyle = System.Windows.Forms.BorderStyle.None, DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, DevExpress.XtraEditors.Controls.BorderStyles.Default)
+                Return Bordi.DaWinForms(MyBase.BorderStyle)
             End Get
             Set(value As DevExpress.XtraEditors.Controls.BorderStyles)
-                MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+                MyBase.BorderStyle = Bordi.AWinForms(value)
             End Set
         End Property
     End Class
@@ -171,10 +181,10 @@ Namespace DevExpress.XtraEditors
 
         Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
             Get
-                Return If(MyBase.BorderStyle = System.Windows.Forms.BorderStyle.None, DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, DevExpress.XtraEditors.Controls.BorderStyles.Default)
+                Return Bordi.DaWinForms(MyBase.BorderStyle)
             End Get
             Set(value As DevExpress.XtraEditors.Controls.BorderStyles)
-                MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+                MyBase.BorderStyle = Bordi.AWinForms(value)
             End Set
         End Property
     End Class
