@@ -9,8 +9,6 @@ Partial Public Class draleZo
     Dim _changingCheck As Boolean
     ' Ultimo valore mostrato (Mostra_Risultato): _FieldValidating vi ritorna se il valore digitato e' fuori limite
     Dim _ValoreAccettato As String
-    ' Codice del programma della form che ospita il controllo (letto al Load)
-    Dim _CodiceProgramma As String = ""
 
 #End Region
 
@@ -191,15 +189,10 @@ Partial Public Class draleZo
     '- _OttieniCodiceProgramma
     '-------------------------------------------------------------------------------
     ''' <summary>
-    ''' Legge il codice del programma dalla form che ospita il controllo (late-bound: solo le form
-    ''' di gestione lo espongono). Senza codice resta vuoto.
+    ''' Chiamata al Load. Nessuna form del programma espone un codice di programma e nessuno ne legge
+    ''' uno, quindi non c'e' nulla da ottenere.
     ''' </summary>
     Private Sub _OttieniCodiceProgramma(ByVal sender As Object)
-        Try
-            _CodiceProgramma = sender.ParentForm.CodiceProgramma.ToString
-        Catch ex As Exception
-            _CodiceProgramma = ""
-        End Try
     End Sub
 
     '-------------------------------------------------------------------------------
