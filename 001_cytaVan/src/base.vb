@@ -674,13 +674,13 @@ Module base
                             filtroPresenze = Trova_Filtro_DataOra(Campi(i))
                         Case "/sdo"
                             CommandLine = True
-                            ImpostaDataOra(Trova_DataOra(Campi(i)), Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numLp))
+                            ImpostaDataOra(Trova_DataOra(Campi(i)), IndiceDispositivo(numLp))
                         Case "/usr"
                             CommandLine = True
-                            Utenti_Leggi(Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numLp))
+                            Utenti_Leggi(IndiceDispositivo(numLp))
                         Case "/usw"
                             CommandLine = True
-                            Utenti_Scrivi(Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numLp))
+                            Utenti_Scrivi(IndiceDispositivo(numLp))
                         Case "/uet"
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))

@@ -119,6 +119,14 @@ Module modFunzioni
     End Function
 
     ''' <summary>
+    ''' Position in Programma.Dispositivi of the terminal with this number (as /NLP gives it), -1 when
+    ''' none has it: the routines that take a list position (all terminals for -1) need it.
+    ''' </summary>
+    Public Function IndiceDispositivo(ByVal numero As Integer) As Integer
+        Return Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numero)
+    End Function
+
+    ''' <summary>
     ''' Same parsing as Trova_Filtro_DataOra, but the result is always logged, not only in debug
     ''' mode.
     ''' </summary>

@@ -46,7 +46,7 @@ Partial Module modImportExport
 
             ' verifica se sono presenti campi dipendenti per precaricare l'elenco
             If InStr(par_Export.Tracciato.ToLower, "b", CompareMethod.Binary) > 0 Then
-                Call Utenti_Leggi(Programma.Dispositivi.FindIndex(Function(d) d.NumeroDispositivo = numLp))
+                Call Utenti_Leggi(IndiceDispositivo(numLp))
             End If
 
             ' -1 forces a lookup on the first punch. Only the last badge is remembered, so
