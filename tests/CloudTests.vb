@@ -168,35 +168,12 @@ Public Class CloudTests
         End Try
     End Sub
 
-    ''' <summary>Risponde Sì (o OK) ai messaggi della finestra e ne tiene il testo.</summary>
-    Private Class Risposte
-        Implements IDisposable
-        Private WithEvents _Orologio As New System.Windows.Forms.Timer With {.Interval = 100}
-        Public ReadOnly Messaggi As New List(Of String)
-
-        Public Sub New()
-            _Orologio.Start()
-        End Sub
-
-        Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
-            For Each finestra In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm").ToList
-                Messaggi.Add(CStr(finestra.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(finestra)))
-                Dim si = finestra.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.Text.Replace("&", "") = "Yes")
-                If si IsNot Nothing Then si.PerformClick() Else finestra.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _Orologio.Dispose()
-        End Sub
-    End Class
-
     <Fact>
     Public Sub Finestra_PaginaCloudEPulsanti()
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
         Dim bv = Global.cytaVan.My.MyProject.Forms.backstageView_info
         _URICLOUD = "https://localhost:44399/api/ak"
-        Using r As New Risposte
+        Using r As New Risponditore
             RegistrazioneAzienda.listaDispositivi = New List(Of ipsDevice)
             ConfigurazioneIniziale()
             utenti_importTXT(mp.Collaboratori, F("u.csv"))

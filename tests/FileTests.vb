@@ -9,7 +9,7 @@ Imports NPOI.HSSF.UserModel
 ''' File di presenze, collaboratori e riepilogo. I parametri della linea di comando si provano
 ''' lanciando il programma con essi, come li lancia un file batch di CreaBatch; i salvataggi e le
 ''' aperture della finestra principale premendo i pulsanti della barra, con la finestra del file a
-''' cui risponde la classe Utente (cmDialog_Save / cmDialog_Load). Cultura italiana come il
+''' cui risponde la classe Risponditore (cmDialog_Save / cmDialog_Load). Cultura italiana come il
 ''' programma.
 ''' </summary>
 Public Class FileTests
@@ -186,49 +186,6 @@ Public Class FileTests
         Assert.Equal({attesa}, File.ReadAllLines(buffer))
     End Sub
 
-    ''' <summary>
-    ''' Fa l'utente davanti alle finestre modali del programma: nella finestra del file scrive il
-    ''' nome del file che gli tocca e preme Salva o Apri; i messaggi li legge e li chiude.
-    ''' (Finestre di Mono: CommonDialog+DialogForm e MessageBox+MessageBoxForm.)
-    ''' </summary>
-    Private Class Utente
-        Implements IDisposable
-        Private WithEvents _Orologio As New System.Windows.Forms.Timer With {.Interval = 100}
-        Private ReadOnly _File As Queue(Of String)
-        Public ReadOnly Messaggi As New List(Of String)
-        Private _Risposta As Form
-
-        Public Sub New(ParamArray nomiFile As String())
-            _File = New Queue(Of String)(nomiFile)
-            _Orologio.Start()
-        End Sub
-
-        Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
-            If _Risposta IsNot Nothing AndAlso Not _Risposta.Visible Then _Risposta = Nothing
-            For Each finestra In Application.OpenForms.Cast(Of Form).ToList
-                Select Case finestra.GetType.Name
-                    Case "DialogForm"
-                        If finestra Is _Risposta Then Continue For
-                        _Risposta = finestra
-                        Dim tutti = Controlli(finestra).ToList
-                        tutti.Last(Function(c) c.GetType Is GetType(ComboBox)).Text = _File.Dequeue
-                        ' Clicked after this tick returns, so the next tick can still answer a message box the dialog opens.
-                        Dim pulsante = tutti.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open")
-                        finestra.BeginInvoke(New MethodInvoker(AddressOf pulsante.PerformClick))
-                    Case "MessageBoxForm"
-                        Messaggi.Add(CStr(finestra.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(finestra)))
-                        finestra.Close()
-                        ' A refused name leaves the file dialog open: cancel it, so the test fails instead of waiting.
-                        If _Risposta IsNot Nothing Then _Risposta.Close()
-                End Select
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _Orologio.Dispose()
-        End Sub
-    End Class
-
     Private Shared Function Elenco() As List(Of String)
         Return timbrate.Select(Function(t) String.Join("|", t.Dispositivo, t.InOut, t.CardID, t.Nome, t.Data, t.ora.TimeOfDay, t.Verifica)).ToList
     End Function
@@ -238,7 +195,7 @@ Public Class FileTests
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
         CaricaTimbrature()
         Dim prima = Elenco()
-        Using u As New Utente(F("p.xml"), F("p.xml"))
+        Using u As New Risponditore(F("p.xml"), F("p.xml"))
             mp.btnPresenze_SaveXML.PerformClick()
             timbrate.Clear()
             mp.btnPresenze_OpenXML.PerformClick()
@@ -252,7 +209,7 @@ Public Class FileTests
     Public Sub Finestra_CollaboratoriXML_SalvaERiapre()
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
         CaricaTimbrature()
-        Using u As New Utente(F("u.xml"), F("u.xml"), F("u2.csv"))
+        Using u As New Risponditore(F("u.xml"), F("u.xml"), F("u2.csv"))
             mp.btnUser_SaveXML.PerformClick()
             utenti.Clear()
             mp.btnUser_OpenXML.PerformClick()
@@ -273,7 +230,7 @@ Public Class FileTests
         Assert.Equal("Dati incompleti", mp.RiepilogoPresenze.GetText(6, 2))
         Assert.Equal(2, Programma.ipsStat.NumeroGiorni)
         Assert.Equal(1, Programma.ipsStat.NumeroGiorniErrori)
-        Using u As New Utente(F("r.csv"), F("r.xml"), F("r.xls"))
+        Using u As New Risponditore(F("r.csv"), F("r.xml"), F("r.xls"))
             mp.btnRiepilogo_SaveCSV.PerformClick()
             mp.btnRiepilogo_SaveXML.PerformClick()
             mp.btnRiepilogo_SalveXLS.PerformClick()
@@ -300,13 +257,9 @@ Public Class FileTests
         Assert.Equal("4,5", mp.RiepilogoPresenze.GetText(4, 1))
     End Sub
 
-    Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Controlli(k)))
-    End Function
-
     ''' <summary>Clic sul pulsante "+" di una cella della griglia (colonna e riga da 1).</summary>
     Private Shared Sub Premi(ByVal g As GARVAREN.milaBex, ByVal col As Integer, ByVal row As Integer)
-        Dim vista = Controlli(g).OfType(Of DataGridView).First
+        Dim vista = Risponditore.Controlli(g).OfType(Of DataGridView).First
         GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(vista, {New DataGridViewCellEventArgs(col - 1, row - 1)})
     End Sub
 
@@ -314,7 +267,7 @@ Public Class FileTests
     Private Shared Function Voce(ByVal finestra As Form, ByVal testo As String) As ToolStripItem
         Dim tutte As Func(Of ToolStripItemCollection, IEnumerable(Of ToolStripItem)) = Nothing
         tutte = Function(c) c.Cast(Of ToolStripItem).SelectMany(Function(v) {v}.Concat(If(TypeOf v Is ToolStripDropDownItem, tutte(DirectCast(v, ToolStripDropDownItem).DropDownItems), {})))
-        Return Controlli(finestra).OfType(Of ToolStrip).SelectMany(Function(b) tutte(b.Items)).First(Function(v) v.Text = testo)
+        Return Risponditore.Controlli(finestra).OfType(Of ToolStrip).SelectMany(Function(b) tutte(b.Items)).First(Function(v) v.Text = testo)
     End Function
 
     <Fact>
@@ -323,7 +276,7 @@ Public Class FileTests
         Dim bv = Global.cytaVan.My.MyProject.Forms.backstageView_info
         CaricaTimbrature()
         TracciatiEsportazione.Clear()
-        Using u As New Utente(F("t.txt"))
+        Using u As New Risponditore(F("t.txt"))
             mp.Show()
             ' File > Tracciati: nuovo tracciato, codice e nome, poi i "+" di dd MM yy HH mm I N v.
             mp.RibbonMenu.ShowApplicationButtonContentControl()

@@ -69,10 +69,6 @@ Public Class MainWindowTests
         Return mp
     End Function
 
-    Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Controlli(k)))
-    End Function
-
     Private Shared Sub Chiama(o As Object, metodo As String, ParamArray argomenti As Object())
         o.GetType.GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o, argomenti)
     End Sub
@@ -87,46 +83,8 @@ Public Class MainWindowTests
 
     ''' <summary>Preme la voce del backstage con quel testo.</summary>
     Private Shared Sub Premi(bv As backstageView_info, testo As String)
-        Controlli(bv.BackStageControl).OfType(Of Button).First(Function(b) b.Text = testo).PerformClick()
+        Risponditore.Controlli(bv.BackStageControl).OfType(Of Button).First(Function(b) b.Text = testo).PerformClick()
     End Sub
-
-    ''' <summary>
-    ''' Risponde alle finestre di messaggio (con le risposte in coda, poi "Yes") e dà i nomi in coda
-    ''' alla finestra dei file; tiene i testi dei messaggi. (Mono: MessageBoxForm e DialogForm.)
-    ''' </summary>
-    Private Class Risponditore
-        Implements IDisposable
-        Private WithEvents _Orologio As New System.Windows.Forms.Timer With {.Interval = 100}
-        Public ReadOnly Messaggi As New List(Of String)
-        Public ReadOnly Risposte As New Queue(Of String)
-        Public ReadOnly FileDaDare As New Queue(Of String)
-
-        Public Sub New()
-            _Orologio.Start()
-        End Sub
-
-        Private Sub Rispondi(sender As Object, e As EventArgs) Handles _Orologio.Tick
-            For Each f In Application.OpenForms.Cast(Of Form).ToList
-                If f.GetType.Name = "DialogForm" AndAlso FileDaDare.Count > 0 AndAlso Application.OpenForms.Cast(Of Form).Last Is f Then
-                    Dim tutti = Controlli(f).ToList
-                    ' Fuori dal Tick: premere Salva può aprire un messaggio a cui rispondere.
-                    f.BeginInvoke(Sub()
-                                      tutti.Last(Function(c) c.GetType Is GetType(ComboBox)).Text = FileDaDare.Peek
-                                      tutti.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
-                                      If Not f.Visible Then FileDaDare.Dequeue()
-                                  End Sub)
-                ElseIf f.GetType.Name = "MessageBoxForm" Then
-                    Messaggi.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                    Dim risposta = If(Risposte.Count > 0, Risposte.Dequeue, "Yes")
-                    Controlli(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = risposta OrElse b.Text = "OK").PerformClick()
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _Orologio.Dispose()
-        End Sub
-    End Class
 
     <Fact>
     Public Sub Griglia_CodiceDaNome_NomeDaCodice_IntestazioneOrdina_BarraSuOgniGriglia()
@@ -158,7 +116,7 @@ Public Class MainWindowTests
         For Each barra In {mp.OblaVex1, mp.GalleVel, mp.OblaVex2}
             Dim g = DirectCast(barra.Griglia_Base, GARVAREN.milaBex)
             Dim righe = g.MaxRows
-            Controlli(barra).OfType(Of ToolStrip).First.Items("btn_InsertRow").PerformClick()
+            Risponditore.Controlli(barra).OfType(Of ToolStrip).First.Items("btn_InsertRow").PerformClick()
             Assert.Equal(righe + 1, g.MaxRows)
         Next
         mp.Close()
@@ -246,7 +204,7 @@ Public Class MainWindowTests
                     Dim cb = Application.OpenForms.OfType(Of CreaBatch).FirstOrDefault
                     If cb Is Nothing OrElse Not cb.Visible Then Return
                     orologio.Stop()
-                    Dim avanti = Controlli(cb).OfType(Of Button).First(Function(b) b.Text = "&Avanti >")
+                    Dim avanti = Risponditore.Controlli(cb).OfType(Of Button).First(Function(b) b.Text = "&Avanti >")
                     avanti.PerformClick() : avanti.PerformClick()
                     cb.cmbArchivio.SelectedIndex = archivio
                     avanti.PerformClick()
@@ -260,7 +218,7 @@ Public Class MainWindowTests
                     For Each risposta In {"Yes", "OK", "No"}
                         r.Risposte.Enqueue(risposta)
                     Next
-                    Controlli(cb).OfType(Of Button).First(Function(b) b.Text = "&Fine").PerformClick()
+                    Risponditore.Controlli(cb).OfType(Of Button).First(Function(b) b.Text = "&Fine").PerformClick()
                 End Sub
             orologio.Start()
             mp.RibbonMenu.ShowApplicationButtonContentControl()
