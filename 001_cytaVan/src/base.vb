@@ -686,6 +686,11 @@ Module base
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
                             GrigliaBase.name = "collaboratori"
                             utenti_exportTXT(GrigliaBase, NomeFile)
+                        Case "/uee"
+                            CommandLine = True
+                            Dim NomeFile As String = Trova_NomeFile(Campi(i))
+                            GrigliaBase.name = "collaboratori"
+                            utenti_exportXLS(GrigliaBase, NomeFile)
                         Case "/uit"
                             CommandLine = True
                             Dim NomeFile As String = Trova_NomeFile(Campi(i))
