@@ -31,6 +31,7 @@ Partial Class frmCalendario
         '
         'Calendario
         '
+        Me.Calendario.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!)
         Me.Calendario.Location = New System.Drawing.Point(0, 0)
         Me.Calendario.MaxSelectionCount = 1
         Me.Calendario.Name = "Calendario"
@@ -42,9 +43,9 @@ Partial Class frmCalendario
         Me.Panel1.Controls.Add(Me.OKButton)
         Me.Panel1.Controls.Add(Me.CancelButton)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.Panel1.Location = New System.Drawing.Point(0, 162)
+        Me.Panel1.Location = New System.Drawing.Point(0, 194)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(178, 36)
+        Me.Panel1.Size = New System.Drawing.Size(247, 36)
         Me.Panel1.TabIndex = 1
         '
         'OKButton
@@ -80,8 +81,7 @@ Partial Class frmCalendario
         Me.AcceptButton = Me.OKButton
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.White
-        Me.ClientSize = New System.Drawing.Size(178, 198)
-        Me.ControlBox = False
+        Me.ClientSize = New System.Drawing.Size(247, 230)
         Me.Controls.Add(Me.Calendario)
         Me.Controls.Add(Me.Panel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
