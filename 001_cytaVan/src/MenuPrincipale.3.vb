@@ -26,16 +26,22 @@ Partial Public Class MenuPrincipale
                     Dim myNewHttpRequest1 As Net.HttpWebRequest = CType(Net.WebRequest.Create(uriGetRequest), Net.HttpWebRequest)
                     myNewHttpRequest1.Method = "GET"
                     myNewHttpRequest1.ContentType = "text"
-                    Dim myHttpWebResponse As Net.HttpWebResponse = CType(myNewHttpRequest1.GetResponse(), Net.HttpWebResponse)
-                    WSAnswer = (New StreamReader(myHttpWebResponse.GetResponseStream)).ReadToEnd
-                    myHttpWebResponse.Close()
+                    Using myHttpWebResponse As Net.HttpWebResponse = CType(myNewHttpRequest1.GetResponse(), Net.HttpWebResponse)
+                        Using Lettore As New StreamReader(myHttpWebResponse.GetResponseStream)
+                            WSAnswer = Lettore.ReadToEnd
+                        End Using
+                        myHttpWebResponse.Close()
+                    End Using
                 Case Uri.UriSchemeHttps
                     Dim myNewHttpRequest1 As Net.HttpWebRequest = CType(Net.WebRequest.Create(uriGetRequest), Net.HttpWebRequest)
                     myNewHttpRequest1.Method = "GET"
                     myNewHttpRequest1.ContentType = "text"
-                    Dim myHttpWebResponse As Net.HttpWebResponse = CType(myNewHttpRequest1.GetResponse(), Net.HttpWebResponse)
-                    WSAnswer = (New StreamReader(myHttpWebResponse.GetResponseStream)).ReadToEnd
-                    myHttpWebResponse.Close()
+                    Using myHttpWebResponse As Net.HttpWebResponse = CType(myNewHttpRequest1.GetResponse(), Net.HttpWebResponse)
+                        Using Lettore As New StreamReader(myHttpWebResponse.GetResponseStream)
+                            WSAnswer = Lettore.ReadToEnd
+                        End Using
+                        myHttpWebResponse.Close()
+                    End Using
             End Select
 
             ' At most one surrounding double quote is removed from each end of the answer.
@@ -54,14 +60,16 @@ Partial Public Class MenuPrincipale
 
                     Case "OK"
                         ' An "OK" answer with no second field throws here, and the outer Catch
-                        ' discards the exception.
+                        ' reports the exception.
                         Dim Risultato As String = WSParams(1)
                     Case "KO"
+                        msgVisualizza(WSAnswer, MsgBoxStyle.Critical)
 
                 End Select
             End If
 
         Catch ex As Exception
+            msgVisualizza(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -384,11 +392,12 @@ Partial Public Class MenuPrincipale
 
         timbrate.Clear()
 
-        For nMyEnroll As Integer = 1 To Presenze.MaxRows
+        For nMyEnroll As Integer = 1 To Presenze.DataRowCnt
             Try
-                ' EnrollNew is declared once outside the loop, and each field is assigned only
-                ' when its cell parses. A cell that fails IsNumeric or IsDate leaves the value
-                ' from the previous row in that field.
+                ' EnrollNew is reinitialized for each row, and each field is assigned only
+                ' when its cell parses. A cell that fails IsNumeric or IsDate keeps the
+                ' initial value in that field.
+                EnrollNew = _Timbrata_Inizializza()
                 Valore = Presenze.GetValue(1, nMyEnroll)
                 If IsNumeric(Valore) Then EnrollNew.EnrollNumber = CType(Valore, Integer)
                 Valore = Presenze.GetValue(2, nMyEnroll)
@@ -429,7 +438,7 @@ Partial Public Class MenuPrincipale
                         EnrollNew.InOut = 0
                 End Select
 
-                _Timbrata_Controlla(EnrollNew)
+                EnrollNew.Riga = _Timbrata_Controlla(EnrollNew)
 
                 Presenze.Row = nMyEnroll
                 ' The sheet's Rows collection is zero-based while GetValue is one-based, hence the
