@@ -192,7 +192,7 @@ Partial Public Class Registrazione
                     PanelPIVA.Enabled = Not LogInRiuscito
                     PanelCA.Enabled = Not LogInRiuscito
                     PanelEmail.Enabled = Not LogInRiuscito
-                    panelCreaPassword.Enabled = Not LogInRiuscito
+                    panelCreaPassword.Enabled = chkCreaAccount.Checked AndAlso Not LogInRiuscito
                     Dim DispoValido As Boolean = False
                     ' Checks for Nothing before Count, since this can run before any registration
                     ' has filled the list.
@@ -301,7 +301,7 @@ Partial Public Class Registrazione
                     Dim messaggio1 As String = ""
                     If risposta.Length > 0 Then
                         ' A non-empty response with no "|" makes the Substring below throw. The
-                        ' outer Catch swallows it, so the user sees nothing.
+                        ' outer Catch reports it to the user.
                         parametri = risposta.Split(New Char() {"|"c})
                         codiceOperazione = parametri(0)
                         ' The response has the form "hash|status|message". Everything after the
@@ -336,7 +336,7 @@ Partial Public Class Registrazione
                 End If
             End If
         Catch ex As Exception
-
+            msgVisualizza("Errore nel tentativo di recupero password." & vbNewLine & ex.Message, MsgBoxStyle.OkOnly, False)
         End Try
     End Sub
 
