@@ -203,10 +203,10 @@ Partial Public Class backstageView_info
                     _XmlNodo_Elemento = _Xml.CreateNode(Xml.XmlNodeType.Element, "Tracciato", "")
                     ' The element and attribute names here make up the file format. Renaming one
                     ' changes what is written for every layout.
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Codice", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Codice")
                     _XmlProprieta.Value = _Elemento.Codice
                     _XmlNodo_Elemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Nome", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Nome")
                     _XmlProprieta.Value = _Elemento.Nome
                     _XmlNodo_Elemento.Attributes.Append(_XmlProprieta)
                     '-------------------------------------------------------------------------------------------
@@ -215,12 +215,12 @@ Partial Public Class backstageView_info
                     _XmlNodo_Elemento_SottoElemento.InnerText = _Elemento.Tracciato
                     '-------------------------------------------------------------------------------------------------
                     'Aggiunta label formato
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Formato", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Formato")
                     _XmlProprieta.Value = _Elemento.Formato
                     _XmlNodo_Elemento_SottoElemento.Attributes.Append(_XmlProprieta)
                     '-------------------------------------------------------------------------------------------------
                     'Aggiunta label generazione tracciato
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "LarghezzaFissa", "")
+                    _XmlProprieta = _Xml.CreateAttribute("LarghezzaFissa")
                     _XmlProprieta.Value = CInt(_Elemento.Flag_LarghezzaFissa)
                     _XmlNodo_Elemento_SottoElemento.Attributes.Append(_XmlProprieta)
                     '-------------------------------------------------------------------------------------------
@@ -229,19 +229,19 @@ Partial Public Class backstageView_info
                     '-------------------------------------------------------------------------------------------
                     'Aggiunta separatori verso l'esterno
                     _XmlNodo_Elemento_SottoElemento = _Xml.CreateNode(Xml.XmlNodeType.Element, "Separatori", "")
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Campo", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Campo")
                     _XmlProprieta.Value = _Elemento.Separatori.Campo
                     _XmlNodo_Elemento_SottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Data", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Data")
                     _XmlProprieta.Value = _Elemento.Separatori.Data
                     _XmlNodo_Elemento_SottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Ora", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Ora")
                     _XmlProprieta.Value = _Elemento.Separatori.Ora
                     _XmlNodo_Elemento_SottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Decimali", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Decimali")
                     _XmlProprieta.Value = _Elemento.Separatori.Decimali
                     _XmlNodo_Elemento_SottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Migliaia", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Migliaia")
                     _XmlProprieta.Value = _Elemento.Separatori.Migliaia
                     _XmlNodo_Elemento_SottoElemento.Attributes.Append(_XmlProprieta)
                     '-------------------------------------------------------------------------------------------
@@ -253,29 +253,29 @@ Partial Public Class backstageView_info
                     '----------------------------------
                     'Aggiunta valori verso
                     _XmlnodoSottoElemento = _Xml.CreateNode(Xml.XmlNodeType.Element, "Verso", "")
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Ingresso_01", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Ingresso_01")
                     _XmlProprieta.Value = _Elemento.Valori.Verso.Ingresso_01
                     _XmlnodoSottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Ingresso_02", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Ingresso_02")
                     _XmlProprieta.Value = _Elemento.Valori.Verso.Ingresso_02
                     _XmlnodoSottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Uscita_01", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Uscita_01")
                     _XmlProprieta.Value = _Elemento.Valori.Verso.Uscita_01
                     _XmlnodoSottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Uscita_02", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Uscita_02")
                     _XmlProprieta.Value = _Elemento.Valori.Verso.Uscita_02
                     _XmlnodoSottoElemento.Attributes.Append(_XmlProprieta)
                     _XmlNodo_Elemento_SottoElemento.AppendChild(_XmlnodoSottoElemento)
                     '----------------------------------
                     'Aggiunta valori timbrata
                     _XmlnodoSottoElemento = _Xml.CreateNode(Xml.XmlNodeType.Element, "Timbrata", "")
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Badge", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Badge")
                     _XmlProprieta.Value = _Elemento.Valori.Timbrata.Badge
                     _XmlnodoSottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Impronta", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Impronta")
                     _XmlProprieta.Value = _Elemento.Valori.Timbrata.Impronta
                     _XmlnodoSottoElemento.Attributes.Append(_XmlProprieta)
-                    _XmlProprieta = _Xml.CreateAttribute(Xml.XmlNodeType.Attribute, "Password", "")
+                    _XmlProprieta = _Xml.CreateAttribute("Password")
                     _XmlProprieta.Value = _Elemento.Valori.Timbrata.Password
                     _XmlnodoSottoElemento.Attributes.Append(_XmlProprieta)
                     _XmlNodo_Elemento_SottoElemento.AppendChild(_XmlnodoSottoElemento)
