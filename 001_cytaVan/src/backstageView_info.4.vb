@@ -355,9 +355,9 @@ Partial Public Class backstageView_info
     Private Sub btnCreaBatch_ItemClick(sender As Object, e As DevExpress.XtraBars.Ribbon.BackstageViewItemEventArgs) Handles btnCreaBatch.ItemClick
         MenuPrincipale.Ribbon.HideApplicationButtonContentControl()
 
-        Dim _form As New CreaBatch
-
-        _form.ShowDialog()
+        Using _form As New CreaBatch
+            _form.ShowDialog()
+        End Using
 
     End Sub
 
