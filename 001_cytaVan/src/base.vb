@@ -664,7 +664,7 @@ Module base
                 Dim Campi() As String = Split(parametriCommand, ",", -1, CompareMethod.Binary)
                 logAggiungi("Inizio lettura parametri linea di comando")
                 For i = 0 To UBound(Campi)
-                    Dim Comando As String = Campi(i).Substring(0, 4).ToLower
+                    Dim Comando As String = Campi(i).PadRight(4).Substring(0, 4).ToLower
                     Select Case Comando
                         Case "/nlp"
                             CommandLine = True
@@ -1208,7 +1208,7 @@ Module base
         Dichiarazioni.Programma.Opzioni.opz_CSVChar = ","
         Dichiarazioni.Programma.Opzioni.opz_XMLFoglioOperatore = 0
 
-        Dim reader1 As XmlReader
+        Dim reader1 As XmlReader = Nothing
         Dim Dati As New DataSet
         If System.IO.File.Exists(fileOgg) Then
             Try
@@ -1217,6 +1217,8 @@ Module base
             Catch ex As Exception
                 risposta.Errore = True
                 risposta.Messaggio = ex.Message
+            Finally
+                If reader1 IsNot Nothing Then reader1.Close()
             End Try
             If Not risposta.Errore Then
                 Try
@@ -1691,10 +1693,10 @@ Fine:
     End Function
 
     Public Function _ExportFormato_Trova(_Tracciato As strExport) As strExport_Formato
-        Dim fineStringa As Boolean = True
+        Dim fineStringa As Boolean = String.IsNullOrEmpty(_Tracciato.Tracciato)
         Dim lx As Integer = 0
 
-        Do Until fineStringa
+        Do Until fineStringa OrElse lx >= _Tracciato.Tracciato.Length
             Dim car As String = _Tracciato.Tracciato.Substring(lx, 1)
             Select Case car
                 Case "H"
@@ -1767,12 +1769,12 @@ Fine:
         Dim fineStringa As Boolean = False
         Do Until fineStringa
             _Index += 1
-            If calcoloStringa = _Tracciato.Tracciato.Substring(_Index, 1) Then
+            If _Index < _Tracciato.Tracciato.Length AndAlso calcoloStringa = _Tracciato.Tracciato.Substring(_Index, 1) Then
                 outStringa &= _Tracciato.Tracciato.Substring(_Index, 1)
             Else
                 fineStringa = True
             End If
-            _Index += 1
+            If fineStringa Then _Index -= 1
         Loop
         Return outStringa
     End Function
