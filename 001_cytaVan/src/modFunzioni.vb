@@ -247,6 +247,10 @@ Module modFunzioni
                 ' minute digits count.
                 nTmp = CInt(Val(tOra.Substring(indice + 1, indice2 - indice)))
                 tMinutiS = nTmp.ToString("00")
+            ElseIf indice >= 0 Then
+                nTmp = CInt(Val(tOra.Substring(indice + 1)))
+                tMinutiS = nTmp.ToString("00")
+                tSecondiS = "00"
             End If
 
             'Verifico se è presente il simbolo dei secondi
