@@ -362,7 +362,7 @@ Partial Module modImportExport
 			' Close flushes the buffered lines to disk, so write errors may surface here rather
 			' than in the loop.
 			Fs.Close()
-			rf.Esito = True
+			rf.Esito = Not rf.Errore
 			logVisualizza("Scrittura completata!")
 		Catch ex As Exception
 			logVisualizza($"Errore nella scrittura del file.{vbCrLf}rif.ERRORE: {ex.Message}")
