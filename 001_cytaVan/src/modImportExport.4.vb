@@ -55,6 +55,8 @@ Partial Module modImportExport
             _riepilogo_exportTXT.Errore = True
             _riepilogo_exportTXT.Esito = False
             _riepilogo_exportTXT.Messaggio = ex.Message
+        Finally
+            file.Dispose()
         End Try
         ' Hiding the progress is wrapped separately, so a failure there does not change the export
         ' result.
@@ -140,7 +142,7 @@ Partial Module modImportExport
         Dim dsALL As New DataSet
         ' A missing file is reported through the result, not by an exception.
         If IO.File.Exists(FileName) Then
-            Dim reader As Xml.XmlReader
+            Dim reader As Xml.XmlReader = Nothing
             Try
                 reader = Xml.XmlReader.Create(FileName, New Xml.XmlReaderSettings())
                 dsALL.ReadXml(reader)
@@ -149,6 +151,8 @@ Partial Module modImportExport
                 _utenti_importXML.Errore = True
                 _utenti_importXML.Esito = False
                 _utenti_importXML.Messaggio = ex.Message
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             ' Stop here if the XML could not be read. The user list was already cleared, so it
             ' stays empty.
@@ -339,7 +343,7 @@ Partial Module modImportExport
         ' error are flushed to disk.
         Try
             file.Close()
-            _utenti_exportTXT.Esito = True
+            If Not _utenti_exportTXT.Errore Then _utenti_exportTXT.Esito = True
         Catch ex As Exception
 
         End Try
