@@ -91,6 +91,8 @@ Module modRegistrazioni
                     If R.Nome.Length = 0 Then
                         If utenti.Count > 0 Then
                             NewRow.Nome = utenti.Item(Utenti_TrovaCodice(R.CardID)).UserName
+                        Else
+                            NewRow.Nome = R.Nome
                         End If
 
                     Else
@@ -106,12 +108,12 @@ Module modRegistrazioni
                 NewRow.Ore100 = Hours
 
                 ' Ore60 is hours plus minutes written as hundredths. For 30600 seconds, Ore100 =
-                ' 8.5, Int(Hours) = 8 and Misc = (30600 - 28800) / 60 = 30, so Ore60 = 8.30.
+                ' 8.5, Misc = 30600 / 60 = 510, 510 \ 60 = 8 and 510 Mod 60 = 30, so Ore60 = 8.30.
                 Hours = Seconds / 3600
-                ' Misc is an Integer, so leftover seconds are rounded to a whole minute when
+                ' Misc is an Integer, so the total seconds are rounded to a whole minute when
                 ' assigned.
-                Misc = (Seconds - Int(Hours) * 3600) / 60
-                NewRow.Ore60 = Int(Hours) + (Misc / 100)
+                Misc = Seconds / 60
+                NewRow.Ore60 = (Misc \ 60) + ((Misc Mod 60) / 100)
 
                 Riepilogo.Add(NewRow)
 
@@ -542,14 +544,14 @@ Module modRegistrazioni
                 OggettoGriglia.SetText(7, Riga + 1, verifica)
 
 
-                ' InOut is not reset per row, so a code outside 1–5 shows the previous row's text,
-                ' or "" on the first row.
+                ' A code outside 1–5 shows "".
                 Select Case unaTimbrata.InOut
                     Case 1 : InOut = "INGRESSO 1"
                     Case 2 : InOut = "INGRESSO 2"
                     Case 3 : InOut = "-----"
                     Case 4 : InOut = "USCITA 1"
                     Case 5 : InOut = "USCITA 2"
+                    Case Else : InOut = ""
                 End Select
 
                 OggettoGriglia.SetText(8, Riga + 1, InOut)
