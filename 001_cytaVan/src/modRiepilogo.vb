@@ -15,8 +15,7 @@ Module modRiepilogo
             Dim i As Integer
             For i = 0 To Riepilogo.Count - 1
                 OggettoGriglia.SetText(2, i + 1, Riepilogo.Item(i).CardID.ToString)
-                ' A failed name lookup is swallowed here, so the name cell may stay empty while
-                ' the rest of the row is still filled.
+                ' A failed name lookup is swallowed here, so the rest of the row is still filled.
                 Try
 
                     If Riepilogo.Item(i).Nome Is Nothing OrElse Riepilogo.Item(i).Nome.Length = 0 Then
@@ -34,7 +33,7 @@ Module modRiepilogo
                         OggettoGriglia.SetText(3, i + 1, Riepilogo.Item(i).Nome)
                     Else
                         Dim IDUtente1 As Integer = Utenti_TrovaCodice(Riepilogo.Item(i).CardID)
-                        OggettoGriglia.SetText(3, i + 1, utenti.Item(IDUtente1).UserName)
+                        OggettoGriglia.SetText(3, i + 1, If(IDUtente1 >= 0, utenti.Item(IDUtente1).UserName, Riepilogo.Item(i).Nome))
                     End If
 
                 Catch ex As Exception
