@@ -164,7 +164,7 @@ Module modUtenti
                     ' A missing, empty or zero fingerprint shows "No"; anything else shows "Sì".
                     If IsNothing(Riga.Impronta) OrElse Riga.Impronta.Length = 0 Then
                         OggettoGriglia.SetText(5, conta, "No")
-                    ElseIf Riga.Impronta = 0 Then
+                    ElseIf IsNumeric(Riga.Impronta) AndAlso Riga.Impronta = 0 Then
                         OggettoGriglia.SetText(5, conta, "No")
                     Else
                         OggettoGriglia.SetText(5, conta, "Sì")
