@@ -41,8 +41,9 @@ Partial Public Class draleZo
             ' This applies only to date fields. The new month is combined with the current year
             ' and day. DateSerial rolls an out-of-range month into the next or previous year, for
             ' example month 13 becomes January of the following year.
-            If FieldType = opz_TipoCampo.t_Date And IsDate(DateSerial(CInt(Date_Year), CInt(value), Date_Day)) Then
-                _value = _ControllaValore(DateSerial(CInt(Date_Year), CInt(Val(value)), Date_Day)).ToString
+            If FieldType = opz_TipoCampo.t_Date AndAlso IsNumeric(value) AndAlso IsDate(DateSerial(CInt(Date_Year), CInt(value), Date_Day)) Then
+                Dim primoGiorno As Date = DateSerial(CInt(Date_Year), CInt(Val(value)), 1)
+                _value = _ControllaValore(DateSerial(primoGiorno.Year, primoGiorno.Month, Math.Min(CInt(Date_Day), Date.DaysInMonth(primoGiorno.Year, primoGiorno.Month)))).ToString
             End If
 
         End Set
@@ -65,7 +66,7 @@ Partial Public Class draleZo
 
             ' As with Date_Month, the new year is combined with the current month and day, and
             ' non-date fields ignore the call.
-            If FieldType = opz_TipoCampo.t_Date And IsDate(DateSerial(CInt(value), CInt(Date_Month), Date_Day)) Then
+            If FieldType = opz_TipoCampo.t_Date AndAlso IsDate(DateSerial(CInt(value), CInt(Date_Month), Date_Day)) Then
                 _value = _ControllaValore(DateSerial(CInt(Val(value)), CInt(Date_Month), Date_Day)).ToString
             End If
 
@@ -184,8 +185,8 @@ Partial Public Class draleZo
             If _DebugInCorso Then Debug.Print("FieldType.SET")
 
             ' The new type is stored before the defaults are applied because the setters called
-            ' below read _FieldType. ShowCalendarButton, for example, acts only when the type is
-            ' already t_Date.
+            ' below read _FieldType. ShowCalendarButton, for example, shows the button only when
+            ' the type is already t_Date.
             _FieldType = value
 
             ' Type defaults are reapplied only when the new type differs from the last one
@@ -444,9 +445,9 @@ Partial Public Class draleZo
         End Get
         Set(ByVal value As Boolean)
 
-            ' This has effect only while the field is a date. For any other type the call is
-            ' ignored, both flag and button keep their state, so FieldType must be set first.
-            If _FieldType = opz_TipoCampo.t_Date Then
+            ' Showing has effect only while the field is a date. For any other type only hiding
+            ' is applied, so FieldType must be set first.
+            If _FieldType = opz_TipoCampo.t_Date OrElse Not value Then
 
                 _ShowCalendarButton = value
 
