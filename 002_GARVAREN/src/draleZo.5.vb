@@ -489,9 +489,9 @@ Partial Public Class draleZo
                         Select Case Tipo
                             Case 0
                                 If IsNumeric(data) Then
-                                    ' Val treats only "." as a decimal point, so "3,5" compares as
-                                    ' 3.
-                                    If Val(data) > Val(_maxValue) Then
+                                    ' String_toDouble reads "," as the decimal point, so "3,5"
+                                    ' compares as 3.5.
+                                    If String_toDouble(data) > String_toDouble(_maxValue) Then
                                         data = _maxValue
                                     End If
                                 Else
@@ -501,7 +501,7 @@ Partial Public Class draleZo
 
                             Case 1
                                 If IsNumeric(data) Then
-                                    If Val(data) < Val(_minValue) Then
+                                    If String_toDouble(data) < String_toDouble(_minValue) Then
                                         data = _minValue
                                     End If
                                 Else
