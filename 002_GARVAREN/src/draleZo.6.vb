@@ -494,6 +494,7 @@ Partial Public Class draleZo
 
                             End If
 
+                            RaiseEvent AfterRead(Me)
                             Return True
                         Else
                             Me.Label_Text = ""
