@@ -210,6 +210,8 @@ Partial Public Class draleZo
                         _EseguiManager()
                     Case _buttonKeyCode
                         Me.btnButton.PerformClick()
+                        app = _value
+                        _value = 0
                     Case _checkKeyCode
                         checkField.Checked = Not checkField.Checked
                     Case opz_TastiFunzione.tf_HELP
