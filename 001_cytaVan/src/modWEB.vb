@@ -464,25 +464,23 @@ Module modWEB
                 Case Uri.UriSchemeHttp
                     Dim request As Net.HttpWebRequest = WebRequest.Create(uri)
                     request.Method = "GET"
-                    Dim response As Net.HttpWebResponse = request.GetResponse()
+                    Using response As Net.HttpWebResponse = request.GetResponse()
 
-                    Dim reader As New StreamReader(response.GetResponseStream())
-                    _risposta = reader.ReadToEnd
-                    _risposta = _risposta.Replace("""", "")
+                        Dim reader As New StreamReader(response.GetResponseStream())
+                        _risposta = reader.ReadToEnd
+                        _risposta = _risposta.Replace("""", "")
 
-                    ' Clean up the streams.
-                    response.Close()
+                    End Using
                 Case Uri.UriSchemeHttps
                     Dim request As Net.HttpWebRequest = WebRequest.Create(uri)
                     request.Method = "GET"
-                    Dim response As Net.HttpWebResponse = request.GetResponse()
+                    Using response As Net.HttpWebResponse = request.GetResponse()
 
-                    Dim reader As New StreamReader(response.GetResponseStream())
-                    _risposta = reader.ReadToEnd
-                    _risposta = _risposta.Replace("""", "")
+                        Dim reader As New StreamReader(response.GetResponseStream())
+                        _risposta = reader.ReadToEnd
+                        _risposta = _risposta.Replace("""", "")
 
-                    ' Clean up the streams.
-                    response.Close()
+                    End Using
             End Select
         Catch ex As Exception
             _risposta = ""
@@ -753,23 +751,22 @@ Module modWEB
                     Case Uri.UriSchemeHttp
                         Dim request As Net.HttpWebRequest = WebRequest.Create(uri)
                         request.Method = "GET"
-                        Dim response As Net.HttpWebResponse = request.GetResponse()
+                        Using response As Net.HttpWebResponse = request.GetResponse()
 
-                        Dim reader As New StreamReader(response.GetResponseStream())
-                        Risposta.Messaggio = reader.ReadToEnd
-                        Risposta.Messaggio = Risposta.Messaggio.Replace("""", "")
+                            Dim reader As New StreamReader(response.GetResponseStream())
+                            Risposta.Messaggio = reader.ReadToEnd
+                            Risposta.Messaggio = Risposta.Messaggio.Replace("""", "")
 
-                        ' Clean up the streams.
-                        response.Close()
+                        End Using
                     Case Uri.UriSchemeHttps
                         Dim request As Net.HttpWebRequest = WebRequest.Create(uri)
                         request.Method = "GET"
                         request.ContentType = "text"
-                        Dim response As Net.HttpWebResponse = request.GetResponse()
-                        Dim reader As New StreamReader(response.GetResponseStream())
                         Dim tempRis As String
-                        tempRis = reader.ReadToEnd
-                        response.Close()
+                        Using response As Net.HttpWebResponse = request.GetResponse()
+                            Dim reader As New StreamReader(response.GetResponseStream())
+                            tempRis = reader.ReadToEnd
+                        End Using
                         If tempRis.StartsWith("""") Then tempRis = tempRis.Substring(1)
                         If tempRis.EndsWith("""") Then tempRis = tempRis.Substring(0, tempRis.Length - 1)
 
