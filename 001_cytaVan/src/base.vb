@@ -1028,7 +1028,7 @@ Module base
         Dichiarazioni.Programma.Dispositivi = New List(Of ipsDevice)
         Dichiarazioni.Programma.Dispositivi.Clear()
         Dim dispositivo As New ipsDevice : dispositivo = Nothing
-        Dim reader1 As XmlReader
+        Dim reader1 As XmlReader = Nothing
         Dim Dati As New DataSet
         Try
             logVisualizza("Lettura registrazioni")
@@ -1040,6 +1040,8 @@ Module base
                     logVisualizza(String.Format("Errore lettura file ({0})", ex.Message))
                     risposta.Errore = True
                     risposta.Messaggio = ex.Message
+                Finally
+                    If reader1 IsNot Nothing Then reader1.Close()
                 End Try
                 If Not risposta.Errore Then
                     Try
@@ -1569,10 +1571,10 @@ Module base
         Dim utente As New ipsUtenti : utente = Nothing
         _User_ClearList()
         Try
-            Dim reader1 As XmlReader
+            Dim reader1 As XmlReader = Nothing
             Dim Dati As New DataSet
             If System.IO.File.Exists(fileOgg) Then
-                Try : reader1 = XmlReader.Create(fileOgg, New XmlReaderSettings()) : Dati.ReadXml(reader1) : Catch ex As Exception : risposta.Errore = True : risposta.Messaggio = ex.Message : End Try
+                Try : reader1 = XmlReader.Create(fileOgg, New XmlReaderSettings()) : Dati.ReadXml(reader1) : Catch ex As Exception : risposta.Errore = True : risposta.Messaggio = ex.Message : Finally : reader1?.Close() : End Try
                 Const numColonne As Integer = 6
                 Dim eColonne(numColonne) As Integer
                 For lx As Integer = 0 To numColonne

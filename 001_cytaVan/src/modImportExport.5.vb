@@ -250,7 +250,7 @@ Partial Module modImportExport
         r.Messaggio = ""
         MenuPrincipale.sbMessaggio.Caption = "Importazione da file XML"
         Application.DoEvents()
-        Dim reader As XmlReader
+        Dim reader As XmlReader = Nothing
         Dim rowMovimento As ipsTimbrate
         Dim rowCollaboratore As ipsUtenti
         Dim ds As DataSet = New DataSet
@@ -262,6 +262,8 @@ Partial Module modImportExport
                 r.Errore = True
                 r.Esito = False
                 r.Messaggio = ex.Message
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             If r.Errore = False Then
                 Try

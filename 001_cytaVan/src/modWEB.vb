@@ -253,7 +253,7 @@ Module modWEB
         Dim xFile As _FileInstallazione
         Dim n As Integer = 0
         Dim posizione_dati As String = ""
-        Dim fs As Xml.XmlReader
+        Dim fs As Xml.XmlReader = Nothing
 
 
         Try
@@ -272,6 +272,8 @@ Module modWEB
             Catch ex As Exception
                 _risposta.Errore = True
                 _risposta.Messaggio = ex.Message
+            Finally
+                If fs IsNot Nothing Then fs.Close()
             End Try
 
             If _risposta.Errore = False Then
