@@ -524,11 +524,10 @@ Module modRegistrazioni
                         OggettoGriglia.SetText(6, Riga + 1, unaTimbrata.Nome)
                     Else
                         ' When the punch already has a name, the grid shows the user list's name
-                        ' for the CardID instead. If the CardID is not found the lookup throws,
-                        ' the catch leaves the cell empty and the row continues.
+                        ' for the CardID instead, or the punch's own name if the CardID is not found.
                         Dim CodiceUtente As Integer
                         CodiceUtente = Utenti_TrovaCodice(unaTimbrata.CardID)
-                        OggettoGriglia.SetText(6, Riga + 1, utenti.Item(CodiceUtente).UserName)
+                        OggettoGriglia.SetText(6, Riga + 1, If(CodiceUtente >= 0, utenti.Item(CodiceUtente).UserName, unaTimbrata.Nome))
                     End If
                 Catch ex As Exception
 
