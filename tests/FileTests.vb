@@ -244,6 +244,16 @@ Public Class FileTests
             Dim anna = New HSSFWorkbook(fs).GetSheet("(9) VERDI ANNA")
             Assert.Equal({"15/12/2026", "0009", "VERDI ANNA", "0", "0"}, anna.GetRow(1).Cells.Select(Function(c) c.ToString))
         End Using
+        ' Uscita di Mario alle 12:59:40: 4 ore e 59 minuti e 40 secondi fanno 5 ore, non 4,60.
+        mp.Presenze.SetText(4, 2, "12:59:40")
+        mp.btnRiepilogo_Aggiona.PerformClick()
+        Assert.Equal("5", mp.RiepilogoPresenze.GetText(5, 1))
+        ' Senza collaboratori i nomi restano quelli delle timbrature, in entrambe le griglie.
+        utenti.Clear()
+        _presenze_CaricaGriglia(mp.Presenze)
+        mp.btnRiepilogo_Aggiona.PerformClick()
+        Assert.Equal("VERDI ANNA", mp.Presenze.GetText(6, 3))
+        Assert.Equal("VERDI ANNA", mp.RiepilogoPresenze.GetText(3, 2))
     End Sub
 
     <Fact>
