@@ -5,8 +5,8 @@ Namespace DevExpress.XtraEditors
     Partial Public Class ComboBoxEdit
         ''' <summary>
         ''' Un indice fuori dall'elenco non seleziona nulla (-1) invece di dare errore: la pagina dei
-        ''' tracciati sceglie l'indice 0 quando l'elenco è ancora vuoto (backstageView_info.2.vb:62) e
-        ''' l'ultimo elemento (Count - 1) di un elenco vuoto (backstageView_info.3.vb:359).
+        ''' tracciati sceglie l'indice 0 quando l'elenco è ancora vuoto (backstageView_info.Schermate.vb:62) e
+        ''' l'ultimo elemento (Count - 1) di un elenco vuoto (backstageView_info.Tracciati.vb:359).
         ''' </summary>
         Public Shadows Property SelectedIndex As Integer
             Get

@@ -1,6 +1,6 @@
 ' Stand-in for the activation/licence server (modWEB commands sent to _URI: ~NUS new account, ~ALI
 ' sign-in, ~ALU, ~LHW, ~RHW device registration, ~CHS service check, ~RPW password reset, ~DNU update
-' check, ~DNR download log, and the unsigned "TCST|" test request of MenuPrincipale.3.vb). It ALWAYS
+' check, ~DNR download log, and the unsigned "TCST|" test request of MenuPrincipale.Griglie.vb). It ALWAYS
 ' refuses: every signed request gets "firma|KO|messaggio", which modWEB verifies and parses as a
 ' refusal; the unsigned test request gets "KO|messaggio".
 Public Module ServerLicenze

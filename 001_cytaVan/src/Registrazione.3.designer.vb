@@ -1,4 +1,0 @@
-Partial Class Registrazione
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,4 +1,0 @@
-Partial Class backstageView_info
-    Inherits System.Windows.Forms.Form
-
-End Class
