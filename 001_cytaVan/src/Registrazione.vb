@@ -184,7 +184,6 @@ Partial Public Class Registrazione
                     panelNuovoDispositivo.Visible = True
                     btnRefreshDispositivi.Visible = False
                     panelNuovoDispositivo.Enabled = True
-                    panelCreaPassword.Enabled = chkCreaAccount.Checked
                     ' The dealer-name panel shows only for sales channel index 2.
                     panelNomeRivenditore.Visible = (Acquisto_Tipo.SelectedIndex = 2)
                     ' Pannelli da rendere visibili solo in determinate circostanze

@@ -109,7 +109,6 @@ Module modRegistrazioni
 
                 ' Ore60 is hours plus minutes written as hundredths. For 30600 seconds, Ore100 =
                 ' 8.5, Misc = 30600 / 60 = 510, 510 \ 60 = 8 and 510 Mod 60 = 30, so Ore60 = 8.30.
-                Hours = Seconds / 3600
                 ' Misc is an Integer, so the total seconds are rounded to a whole minute when
                 ' assigned.
                 Misc = Seconds / 60
