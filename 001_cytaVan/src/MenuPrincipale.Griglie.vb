@@ -30,7 +30,6 @@ Partial Public Class MenuPrincipale
                         Using Lettore As New StreamReader(myHttpWebResponse.GetResponseStream)
                             WSAnswer = Lettore.ReadToEnd
                         End Using
-                        myHttpWebResponse.Close()
                     End Using
                 Case Uri.UriSchemeHttps
                     Dim myNewHttpRequest1 As Net.HttpWebRequest = CType(Net.WebRequest.Create(uriGetRequest), Net.HttpWebRequest)
@@ -40,7 +39,6 @@ Partial Public Class MenuPrincipale
                         Using Lettore As New StreamReader(myHttpWebResponse.GetResponseStream)
                             WSAnswer = Lettore.ReadToEnd
                         End Using
-                        myHttpWebResponse.Close()
                     End Using
             End Select
 
