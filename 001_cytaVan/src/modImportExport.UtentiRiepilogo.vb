@@ -343,7 +343,7 @@ Partial Module modImportExport
         ' error are flushed to disk.
         Try
             file.Close()
-            If Not _utenti_exportTXT.Errore Then _utenti_exportTXT.Esito = True
+            _utenti_exportTXT.Esito = Not _utenti_exportTXT.Errore
         Catch ex As Exception
 
         End Try
