@@ -110,7 +110,7 @@ Partial Module modImportExport
                                     Case "Presenze".ToLower
                                         Dim tim As ipsTimbrate = Nothing
                                         c = 0
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 ' Numeric cells arrive as Double. A value outside
                                                 ' the Integer range throws OverflowException here,
@@ -119,25 +119,25 @@ Partial Module modImportExport
                                             End If
                                         End If
                                         c = 1
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 tim.Dispositivo = CInt(Riga.Item(c))
                                             End If
                                         End If
                                         c = 2
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 tim.Data = Convert.ToDateTime(Riga.Item(c))
                                             End If
                                         End If
                                         c = 3
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 tim.ora = CDate(Riga.Item(c))
                                             End If
                                         End If
                                         c = 4
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 ' Val reads leading digits and stops at the first
                                                 ' other character, so "12A" gives 12 and plain text
@@ -146,19 +146,19 @@ Partial Module modImportExport
                                             End If
                                         End If
                                         c = 5
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 tim.Nome = CStr(Riga.Item(c))
                                             End If
                                         End If
                                         c = 6
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 tim.Verifica = CInt(Val(Riga.Item(c)))
                                             End If
                                         End If
                                         c = 7
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 tim.InOut = CInt(Val(Riga.Item(c)))
                                             End If
@@ -169,31 +169,31 @@ Partial Module modImportExport
                                     Case "Collaboratori".ToLower
                                         Dim utente As ipsUtenti = Nothing
                                         c = 0
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 utente.EnrollNumber = CInt(Convert.ToInt64(Riga.Item(c)))
                                             End If
                                         End If
                                         c = 1
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 utente.UserName = CStr(Riga.Item(c))
                                             End If
                                         End If
                                         c = 2
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 utente.CardID = CStr(Riga.Item(c))
                                             End If
                                         End If
                                         c = 3
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 utente.Password = CStr(Riga.Item(c))
                                             End If
                                         End If
                                         c = 4
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 ' Going through Val stores the number as text, so
                                                 ' "007" is stored as "7".
@@ -201,13 +201,13 @@ Partial Module modImportExport
                                             End If
                                         End If
                                         c = 5
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 utente.Enabled = CInt(Val(Riga.Item(c)))
                                             End If
                                         End If
                                         c = 6
-                                        If Colonne >= c Then
+                                        If Colonne > c Then
                                             If Not IsDBNull(Riga.Item(c)) Then
                                                 utente.MachinePrivilege = CInt(Val(Riga.Item(c)))
                                             End If
@@ -286,7 +286,8 @@ Partial Module modImportExport
                     Sostituisci = True
                 End If
                 '*** assegno i parametri al foglio excel;
-                fooSheet.Name = String.Format("({0}) {1}", Utente.EnrollNumber, Utente.UserName).Trim
+                ' Excel takes at most 31 characters in a sheet name, none of them : \ / ? * [ ]
+                fooSheet.Name = Left(String.Join("_", String.Format("({0}) {1}", Utente.EnrollNumber, Utente.UserName).Split(":\/?*[]".ToCharArray)).Trim, 31)
                 'formatto le intestazioni
                 With fooSheet.Rows(0)
                     .Font.Bold = True
@@ -448,10 +449,9 @@ Partial Module modImportExport
                         Risposta.Errore = True
                         Risposta.Messaggio = ex.Message
                     End Try
+                    ' Updated for every written record, and compared with the next one's CardID.
+                    UtentePrecedente = If(Raggruppamento = 2, Riepilogo(RecordCounter).CardID, If(Raggruppamento = 1, timbrate(RecordCounter).CardID, 0))
                 End If
-                ' Updated for every record, skipped hidden ones included, and compared with the
-                ' next record's CardID.
-                UtentePrecedente = If(Raggruppamento = 2, Riepilogo(RecordCounter).CardID, If(Raggruppamento = 1, timbrate(RecordCounter).CardID, 0))
             Next
 
             'rimuovo i fogli vuoti
