@@ -94,8 +94,8 @@ Partial Module modImportExport
         If Not Risposta.Errore Then
           Select Case CType(OggettoGriglia, FpSpread).Name.ToLower
             Case "Presenze".ToLower
-              ' When this option is 1, punches go on one sheet per enabled employee, plus one
-              ' shared sheet for punches whose card matches no one.
+              ' When this option is 1, punches go on one sheet per employee, plus one shared
+              ' sheet for punches whose card matches no one.
               If Dichiarazioni.Programma.Opzioni.opz_XMLFoglioOperatore = 1 Then
                 ' Presentazione dell'attendant organizzata a fogli
 
@@ -106,8 +106,8 @@ Partial Module modImportExport
 
 
                 Try
-                  For Each User As ipsUtenti In (From X As ipsUtenti In utenti Where X.Enabled = 1)
-                    Dim TTemp As DataTable = TModello
+                  For Each User As ipsUtenti In utenti
+                    Dim TTemp As DataTable = TModello.Clone()
                     ' Each sheet is named "(EnrollNumber) UserName", e.g. enrolment 12 gives "(12)
                     ' Name".
                     TTemp.TableName = String.Format("({0}) {1}", User.EnrollNumber, User.UserName).Trim
@@ -119,7 +119,7 @@ Partial Module modImportExport
 
 
                 Try
-                  Dim LastPwd As Integer = 0
+                  Dim LastPwd As Integer = -1
                   Dim LastTable As Integer = 0
                   ' This stays -1 until the first unmatched card appears. After that, the single
                   ' "Utenti non anagrafati" table is reused for every later unmatched punch.
@@ -144,7 +144,8 @@ Partial Module modImportExport
                           ' will occupy.
                           UnTable = TempDs.Tables.Count
 
-                          Dim NewTable As New DataTable("Utenti non anagrafati")
+                          Dim NewTable As DataTable = TModello.Clone()
+                          NewTable.TableName = "Utenti non anagrafati"
                           TempDs.Tables.Add(NewTable)
                         End If
                         LastTable = UnTable
@@ -199,11 +200,13 @@ Partial Module modImportExport
               If Dichiarazioni.Programma.Opzioni.opz_XMLFoglioOperatore = 1 Then
                 ' Presentazione dell'attendant organizzata a fogli
 
+                Dim TModello As DataTable = TempDs.Tables.Item(0)
                 TempDs.Tables.Clear()
 
-                ' Unlike the punch export, this creates a table for every user, enabled or not.
+                ' As in the punch export, there is a table for every user, enabled or not.
                 For Each User As ipsUtenti In utenti
-                  Dim TTemp As New DataTable(String.Format("({0}) {1}", User.EnrollNumber, User.UserName).Trim)
+                  Dim TTemp As DataTable = TModello.Clone()
+                  TTemp.TableName = String.Format("({0}) {1}", User.EnrollNumber, User.UserName).Trim
                   TempDs.Tables.Add(TTemp)
                 Next
 
@@ -211,35 +214,32 @@ Partial Module modImportExport
                 Dim LastTable As Integer = 0
                 Dim UnTable As Integer = -1
 
-                ' Scansiono tutte le letture per inserirle nel resoconto
-                For Riga = 0 To timbrate.Count - 1
-                  If Not CommandLine And timbrate(Riga).Nascosta Then
-                    ' Questo record è nascosto
-                  Else
-                    If CDbl(LastPwd) <> timbrate(Riga).CardID Then
-                      LastTable = Utente_TrovaIndex(timbrate(Riga).CardID)
-                    End If
-
-                    LastPwd = timbrate(Riga).CardID
-
-                    If LastTable < 0 Then
-                      If UnTable < 0 Then
-                        UnTable = TempDs.Tables.Count
-
-                        Dim NewTable As New DataTable("Utenti non anagrafati")
-                        TempDs.Tables.Add(NewTable)
-                      End If
-                      LastTable = UnTable
-                    End If
-
-                    TempDs.Tables(LastTable).Rows.Add()
-                    TPwd = TempDs.Tables(LastTable).Rows.Count - 1
-                    TempDs.Tables(LastTable).Rows(TPwd)(0) = Riepilogo.Item(Riga).Data.ToString("dd/MM/yyyy")
-                    TempDs.Tables(LastTable).Rows(TPwd)(1) = Riepilogo.Item(Riga).CardID.ToString("0000")
-                    TempDs.Tables(LastTable).Rows(TPwd)(2) = Riepilogo.Item(Riga).Nome
-                    TempDs.Tables(LastTable).Rows(TPwd)(3) = Riepilogo.Item(Riga).Ore100
-                    TempDs.Tables(LastTable).Rows(TPwd)(4) = Riepilogo.Item(Riga).Ore60
+                ' Scansiono tutte le righe del resoconto; come nel foglio unico, nessuna è nascosta
+                For Riga = 0 To Riepilogo.Count - 1
+                  If LastPwd <> CStr(Riepilogo.Item(Riga).CardID) Then
+                    LastTable = Utente_TrovaIndex(Riepilogo.Item(Riga).CardID)
                   End If
+
+                  LastPwd = Riepilogo.Item(Riga).CardID
+
+                  If LastTable < 0 Then
+                    If UnTable < 0 Then
+                      UnTable = TempDs.Tables.Count
+
+                      Dim NewTable As DataTable = TModello.Clone()
+                      NewTable.TableName = "Utenti non anagrafati"
+                      TempDs.Tables.Add(NewTable)
+                    End If
+                    LastTable = UnTable
+                  End If
+
+                  TempDs.Tables(LastTable).Rows.Add()
+                  TPwd = TempDs.Tables(LastTable).Rows.Count - 1
+                  TempDs.Tables(LastTable).Rows(TPwd)(0) = Riepilogo.Item(Riga).Data.ToString("dd/MM/yyyy")
+                  TempDs.Tables(LastTable).Rows(TPwd)(1) = Riepilogo.Item(Riga).CardID.ToString("0000")
+                  TempDs.Tables(LastTable).Rows(TPwd)(2) = Riepilogo.Item(Riga).Nome
+                  TempDs.Tables(LastTable).Rows(TPwd)(3) = Riepilogo.Item(Riga).Ore100
+                  TempDs.Tables(LastTable).Rows(TPwd)(4) = Riepilogo.Item(Riga).Ore60
                 Next
 
               Else
@@ -277,11 +277,20 @@ Partial Module modImportExport
         End If
 
         Try
-          ' Every row was added in memory, so Update sends each one as an INSERT. Only the table
-          ' named after the grid is written.
+          ' Every row was added in memory, so Update sends each one as an INSERT. Each table is
+          ' written to the sheet of its name.
           ExcelTemp.InsertCommand = ObjCmdBldr.GetInsertCommand
 
-          ExcelTemp.Update(TempDs, CType(OggettoGriglia, FpSpread).Name)
+          For Each Tabella As DataTable In TempDs.Tables
+            Dim ExcelFoglio As OleDbDataAdapter = ExcelTemp
+            If Tabella.TableName <> CType(OggettoGriglia, FpSpread).Name Then
+              ' A per-operator table gets its own sheet, created as the grid's sheet was.
+              Call New OleDbCommand(TempCmd.Replace("[" & CType(OggettoGriglia, FpSpread).Name & "]", "[" & Tabella.TableName & "]"), ExcelConnection).ExecuteNonQuery()
+              ExcelFoglio = New OleDbDataAdapter("SELECT * FROM [" & Tabella.TableName & "]", ExcelConnection)
+              ExcelFoglio.InsertCommand = New OleDbCommandBuilder(ExcelFoglio).GetInsertCommand
+            End If
+            ExcelFoglio.Update(Tabella)
+          Next
           ExcelTemp.Dispose()
           TempDs.Dispose()
           ObjCmdBldr.Dispose()
