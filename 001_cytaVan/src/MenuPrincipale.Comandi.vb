@@ -171,17 +171,23 @@ Partial Public Class MenuPrincipale
 
 
     Private Sub MenuPrincipale_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Dim _resp As New RispostaFunzioni With {.Errore = False, .Esito = True, .Messaggio = ""}
+        Dim Errori As String = ""
         Try
-            ' Users are written only when the list is non-empty and the option is 1. Exceptions
-            ' are swallowed so the form always closes.
+            ' Users are written only when the list is non-empty and the option is 1. A save that
+            ' fails asks whether to close all the same.
             If utenti.Count > 0 Then
-                If Opzioni.flag_Collaboratori_SalvaUscita = 1 Then UtentiDisponibili_ScriviFile()
+                If Opzioni.flag_Collaboratori_SalvaUscita = 1 Then _resp = UtentiDisponibili_ScriviFile()
+                If _resp.Errore Then Errori &= vbCrLf & _resp.Messaggio
             End If
 
             If Opzioni.flag_Presenze_SalvaUscita = 1 Then
                 ' The same file in the start-up folder is overwritten on every close.
-                _exportXML(Presenze, Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"))
+                _resp = _exportXML(Presenze, Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"))
+                If _resp.Errore Then Errori &= vbCrLf & _resp.Messaggio
             End If
+
+            If Errori <> "" AndAlso MsgBox("Salvataggio non riuscito:" & Errori & vbCrLf & "Chiudere comunque il programma?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, Application.ProductName) = MsgBoxResult.No Then e.Cancel = True
 
         Catch ex As Exception
 
@@ -454,7 +460,8 @@ Partial Public Class MenuPrincipale
             sbMessaggio.Caption = "Salvataggio lista utenti"
             Application.DoEvents()
             _Utenti_GeneraElenco()
-            UtentiDisponibili_ScriviFile()
+            Dim _resp As RispostaFunzioni = UtentiDisponibili_ScriviFile()
+            If _resp.Errore Then msgVisualizza(_resp.Messaggio, MsgBoxStyle.Critical)
             cmbUtenti_Carica(cmbUtenti)
             cmbUtenti_CaricaGriglia(Presenze, 6)
             cmbUtenti_CaricaGriglia(RiepilogoPresenze, 3)

@@ -307,7 +307,7 @@ Partial Public Class backstageView_info
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Application.ProductName)
         End Try
     End Sub
 

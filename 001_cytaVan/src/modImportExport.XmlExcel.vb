@@ -205,7 +205,9 @@ Partial Module modImportExport
                 objWriter.WriteEndDocument()
                 objWriter.Close()
             Catch ex As Exception
-
+                r.Errore = True
+                r.Esito = False
+                r.Messaggio = ex.Message
             End Try
         End If
         Return r

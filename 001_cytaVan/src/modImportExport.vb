@@ -408,15 +408,20 @@ Partial Module modImportExport
             logVisualizza("Creazione file completata")
         Catch ex As Exception
             logVisualizza($"Errore nella creazione del file.{vbNewLine}rif.ERRORE: {ex.Message}")
+            ret.Errore = True
+            ret.Messaggio = ex.Message
         End Try
 
         Try
             logVisualizza("Scrittura file...")
             Writer.Close()
-            ret.Esito = True
+            ret.Esito = Not ret.Errore
             logVisualizza("Scrittura completata!")
         Catch ex As Exception
             logVisualizza($"Errore nella scrittura del file.{vbNewLine}rif.ERRORE: {ex.Message}")
+            ret.Errore = True
+            ret.Esito = False
+            ret.Messaggio = ex.Message
         End Try
 
         Try
@@ -427,9 +432,8 @@ Partial Module modImportExport
                 MenuPrincipale.ProgressBar_Visible = False
             End If
 
-            ' Errors while building rows are only logged. The result turns to failure only when
-            ' resetting the status bar throws.
-            ret.Esito = True
+            ' A row or write error above has already turned the result to failure.
+            ret.Esito = Not ret.Errore
         Catch ex As Exception
             logVisualizza($"Errore nell'aggiornamento del menu principale.{vbNewLine}rif.ERRORE: {ex.Message}")
             ret.Errore = True
@@ -677,7 +681,10 @@ Partial Module modImportExport
             Writer.Close()
 
         Catch ex As Exception
-
+            logVisualizza($"Errore nella creazione del file.{vbNewLine}rif.ERRORE: {ex.Message}")
+            ret.Errore = True
+            ret.Esito = False
+            ret.Messaggio = ex.Message
         Finally
 
             Try
