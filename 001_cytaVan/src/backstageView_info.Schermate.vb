@@ -151,6 +151,7 @@ Partial Public Class backstageView_info
 
     Private Sub Configurazione_Salva(Optional showMessage As Boolean = False)
 
+        Dim Precedenti As New List(Of ipsDevice)(Programma.Dispositivi)
         Programma.Dispositivi.Clear()
 
         Dim i As Integer
@@ -167,9 +168,10 @@ Partial Public Class backstageView_info
                     msgVisualizza("Attenzione! Parametri di configurazione di rete non corretti, impossibile continuare.", vbCritical, False)
                 End If
 
-                ' An invalid row ends the save after Dispositivi has already been cleared, so
-                ' memory keeps only the rows before it, the file is not written and the combos are
-                ' not reloaded.
+                ' An invalid row ends the save: Dispositivi gets back the list it had, the file is
+                ' not written and the combos are not reloaded.
+                Programma.Dispositivi.Clear()
+                Programma.Dispositivi.AddRange(Precedenti)
                 Exit Sub
             End If
 
