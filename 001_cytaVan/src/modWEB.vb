@@ -116,7 +116,8 @@ Module modWEB
                                 If _file.BrabeRia.Zipped Then
                                     FileDecomprimi(_file.BrabeRia.FileName_Download, ris.ValoreT02)
                                 End If
-                                Dim stringaRun As String = ris.ValoreT01
+                                ' A zipped package is run from the setup it holds, extracted beside it.
+                                Dim stringaRun As String = If(_file.BrabeRia.Zipped, Path.Combine(ris.ValoreT02, _file.BrabeRia.FileName_InternalZIP), ris.ValoreT01)
                                 Try
                                     Shell(stringaRun, AppWinStyle.NormalFocus, False)
                                     End
@@ -631,7 +632,7 @@ Module modWEB
         Dim Risposta As RispostaFunzioni
 
         Try
-            Dim DataBytes As Byte()
+            Dim DataBytes As Byte() = File.ReadAllBytes(Path.Combine(Address, fileNameOriginale))
             Risposta = FileUpload(fileName, DataBytes)
         Catch ex As Exception
 
