@@ -700,8 +700,8 @@ trovato:
         strAnno = Now.Year
         strMese = Now.Month
         strGiorno = Now.Day
-        ' ShortTime depends on the regional settings. After AM/PM and colons are removed and "00"
-        ' is added, the result must still be six digits for the 14-character check to pass.
+        ' ShortTime is always the 24-hour HH:mm, whatever the regional settings, so once colons
+        ' are removed and "00" is added the time has the six digits the 14-character check needs.
         strOra = FormatDateTime(Now, DateFormat.ShortTime)
 
         strOra = Replace(strOra, " PM", "")
