@@ -204,6 +204,17 @@ Public Class CloudTests
             Assert.Contains("Ragione Sociale: Ditta di prova", bv.listaCloud.Items.Cast(Of Object).Select(Function(o) o.ToString))
             mp.btnUser_EsportaCloud.PerformClick()
             Assert.Equal(2, File.ReadAllLines(Path.Combine(_Server.Dati, "utenti_" & _Codice & ".txt")).Length)
+            ' Se la copia locale in Cloud\Send non si può creare, l'invio lo dice.
+            Dim cloud = Path.Combine(Application.StartupPath, "Cloud")
+            If Directory.Exists(cloud) Then Directory.Move(cloud, cloud & ".prova")
+            File.WriteAllText(cloud, "")
+            Try
+                mp.btnRecPresenze_EsportaCloud.PerformClick()
+            Finally
+                File.Delete(cloud)
+                If Directory.Exists(cloud & ".prova") Then Directory.Move(cloud & ".prova", cloud)
+            End Try
+            Assert.Equal("Errore durante la trasmissione dei dati al server in cloud.", r.Messaggi.Last)
             mp.btnRecPresenze_EsportaCloud.PerformClick()
             Assert.Equal({Inviate}, Ricevute())
             mp.btnUser_ImportaCloud.PerformClick()

@@ -159,19 +159,38 @@ Public Class FileTests
         File.WriteAllText(Path.Combine(Bin, "_cytaVan.xml"),
             "<NewDataSet><Opzioni><Opz000>0</Opz000><Opz001>0</Opz001><Opz002>0</Opz002><Opz003>0</Opz003>" &
             "<Opz004>1</Opz004><Opz005>,</Opz005><Opz006>1</Opz006></Opzioni></NewDataSet>")
-        ' Per prima una timbratura senza ID (0): va nel foglio di chi non è in anagrafica.
-        Scrivi("in.csv", {"0001,1,0000000000,,15/12/2026,07:00:00,000035"}.Concat(Timbrature).ToArray)
-        Scrivi("u.csv", Collaboratori)
+        ' Per prima una timbratura senza ID (0): va nel foglio di chi non è in anagrafica. Una barra
+        ' nel nome, che Excel non vuole nel nome di un foglio, diventa "_".
+        Scrivi("in.csv", {"0001,1,0000000000,,15/12/2026,07:00:00,000035"}.Concat(Timbrature).Concat({"0003,1,0000000011,NERI/LUCA,15/12/2026,10:00:00,000035"}).ToArray)
+        Scrivi("u.csv", Collaboratori.Concat({"000011,NERI/LUCA,44,,0,1,0"}).ToArray)
         Esegui("/uit=" & F("u.csv") & ",/pit=" & F("in.csv") & ",/pee=" & F("out.xls"))
         Using fs As New FileStream(F("out.xls"), FileMode.Open, FileAccess.Read)
             Dim libro As New HSSFWorkbook(fs)
-            Assert.Equal(3, libro.NumberOfSheets)
+            Assert.Equal(4, libro.NumberOfSheets)
+            Assert.Equal("NERI/LUCA", libro.GetSheet("(11) NERI_LUCA").GetRow(1).GetCell(5).StringCellValue)
             Assert.Equal("0000", libro.GetSheet("Utenti non anagrafati").GetRow(1).GetCell(4).StringCellValue)
             Dim mario = libro.GetSheet("(7) ROSSI MARIO")
             Assert.Equal("Progressivo", mario.GetRow(0).GetCell(0).StringCellValue)
             Assert.Equal("12:30:00", mario.GetRow(2).GetCell(3).StringCellValue)
             Assert.Equal(2, mario.LastRowNum)
             Assert.Equal("VERDI ANNA", libro.GetSheet("(9) VERDI ANNA").GetRow(1).GetCell(5).StringCellValue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Finestra_PresenzeXLS_TimbraturaNascostaNonCambiaFoglio()
+        Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
+        CaricaTimbrature()
+        ' Anna timbra di nuovo alle 17:00; la sua prima timbratura, nascosta, non si esporta.
+        presenze_importTXT(mp.Presenze, Scrivi("in.csv", Timbrature.Concat({"0002,5,0000000009,VERDI ANNA,15/12/2026,17:00:00,000035"}).ToArray))
+        mp.Presenze.rowHidden(3) = True
+        Using u As New Risponditore(F("p.xls"))
+            mp.btnPresenze_SaveXLS.PerformClick()
+        End Using
+        Using fs As New FileStream(F("p.xls"), FileMode.Open, FileAccess.Read)
+            Dim libro As New HSSFWorkbook(fs)
+            Assert.Equal(2, libro.GetSheet("(7) ROSSI MARIO").LastRowNum)
+            Assert.Equal({"17:00:00", "VERDI ANNA"}, {3, 5}.Select(Function(c) libro.GetSheet("(9) VERDI ANNA").GetRow(1).GetCell(c).StringCellValue))
         End Using
     End Sub
 
@@ -214,6 +233,16 @@ Public Class FileTests
             utenti.Clear()
             mp.btnUser_OpenXML.PerformClick()
             mp.btnUser_SaveTXT.PerformClick()
+            ' Registra: se il file degli utenti non si può scrivere, lo dice.
+            Dim registro = Path.Combine(Application.StartupPath, "_cytaVan_Utenti.xml")
+            File.Delete(registro)
+            Directory.CreateDirectory(registro)
+            Try
+                mp.btnUser_Register.PerformClick()
+            Finally
+                Directory.Delete(registro)
+            End Try
+            Assert.Contains("_cytaVan_Utenti.xml", u.Messaggi.Last)
         End Using
         Assert.Equal(Collaboratori, File.ReadAllLines(F("u2.csv")))
         Assert.Equal("VERDI ANNA", mp.Collaboratori.GetText(2, 2))
@@ -300,11 +329,22 @@ Public Class FileTests
             Next
             Assert.Equal("dd/MM/yy HH:mm I N v", bv.Tracciato.Text)
             bv.btnRegistraTracciati.PerformClick()
-            Assert.Contains("Codice=""T2""", File.ReadAllText(Path.Combine(Application.StartupPath, "_cytaVan_Config.xml")))
+            Dim config = Path.Combine(Application.StartupPath, "_cytaVan_Config.xml")
+            Assert.Contains("Codice=""T2""", File.ReadAllText(config))
+            ' Se il file non si può riscrivere, lo dice.
+            File.Delete(config)
+            Directory.CreateDirectory(config)
+            Try
+                bv.btnRegistraTracciati.PerformClick()
+            Finally
+                Directory.Delete(config)
+            End Try
             mp.RibbonMenu.HideApplicationButtonContentControl()
             Voce(mp, "T2 - Paghe").PerformClick()
             mp.Close()
-            Assert.Equal({"Operazione eseguita!", "Operazione completata"}, u.Messaggi)
+            Assert.Equal(3, u.Messaggi.Count)
+            Assert.Contains("_cytaVan_Config.xml", u.Messaggi(1))
+            Assert.Equal({"Operazione eseguita!", "Operazione completata"}, {u.Messaggi(0), u.Messaggi(2)})
         End Using
         Assert.Equal({"15/12/26 08:00 7 R 1 ", "15/12/26 12:30 7 R 4 ", "15/12/26 09:15 9 V 2 "}, File.ReadAllLines(F("t.txt")))
     End Sub
@@ -317,6 +357,20 @@ Public Class FileTests
         Programma.Opzioni.flag_Collaboratori_SalvaUscita = 1
         Dim prima = Elenco()
         mp.Show()
+        ' Se le presenze non si possono salvare, l'uscita lo dice e si può restare.
+        Dim salvate = Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml")
+        File.Delete(salvate)
+        Directory.CreateDirectory(salvate)
+        Try
+            Using u As New Risponditore
+                u.Risposte.Enqueue("No")
+                mp.Close()
+                Assert.StartsWith("Salvataggio non riuscito:", u.Messaggi.Single)
+            End Using
+        Finally
+            Directory.Delete(salvate)
+        End Try
+        Assert.True(mp.Visible)
         mp.Close()
         timbrate.Clear()
         utenti.Clear()

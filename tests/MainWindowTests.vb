@@ -169,6 +169,7 @@ Public Class MainWindowTests
             ' Una LAN senza indirizzo non passa IP_Valido: nulla è scritto.
             bv.Griglia.SetText(6, 1, "")
             bv.btnSaveConfig.PerformClick()
+            Assert.Equal(2, Programma.Dispositivi.Count)
             bv.Griglia.SetText(6, 1, "127.0.0.2")
             bv.Griglia.SetText(3, 1, "Portineria")
             bv.btnSaveConfig.PerformClick()
