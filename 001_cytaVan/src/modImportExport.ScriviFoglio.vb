@@ -210,13 +210,13 @@ Partial Module modImportExport
                   TempDs.Tables.Add(TTemp)
                 Next
 
-                Dim LastPwd As String = ""
+                Dim LastPwd As Integer = -1
                 Dim LastTable As Integer = 0
                 Dim UnTable As Integer = -1
 
                 ' Scansiono tutte le righe del resoconto; come nel foglio unico, nessuna è nascosta
                 For Riga = 0 To Riepilogo.Count - 1
-                  If LastPwd <> CStr(Riepilogo.Item(Riga).CardID) Then
+                  If LastPwd <> Riepilogo.Item(Riga).CardID Then
                     LastTable = Utente_TrovaIndex(Riepilogo.Item(Riga).CardID)
                   End If
 
