@@ -74,6 +74,17 @@ Public Class FileTests
         End Using
     End Sub
 
+    ''' <summary>Esegue l'azione con una cartella al posto del file, che così non si può scrivere.</summary>
+    Private Shared Sub NonScrivibile(ByVal nome As String, ByVal azione As Action)
+        File.Delete(nome)
+        Directory.CreateDirectory(nome)
+        Try
+            azione()
+        Finally
+            Directory.Delete(nome)
+        End Try
+    End Sub
+
     ''' <summary>Collaboratori e timbrature caricati come li carica l'apertura dei due CSV.</summary>
     Private Sub CaricaTimbrature()
         Dim mp = Global.cytaVan.My.MyProject.Forms.MenuPrincipale
@@ -234,14 +245,7 @@ Public Class FileTests
             mp.btnUser_OpenXML.PerformClick()
             mp.btnUser_SaveTXT.PerformClick()
             ' Registra: se il file degli utenti non si può scrivere, lo dice.
-            Dim registro = Path.Combine(Application.StartupPath, "_cytaVan_Utenti.xml")
-            File.Delete(registro)
-            Directory.CreateDirectory(registro)
-            Try
-                mp.btnUser_Register.PerformClick()
-            Finally
-                Directory.Delete(registro)
-            End Try
+            NonScrivibile(Path.Combine(Application.StartupPath, "_cytaVan_Utenti.xml"), Sub() mp.btnUser_Register.PerformClick())
             Assert.Contains("_cytaVan_Utenti.xml", u.Messaggi.Last)
         End Using
         Assert.Equal(Collaboratori, File.ReadAllLines(F("u2.csv")))
@@ -332,13 +336,7 @@ Public Class FileTests
             Dim config = Path.Combine(Application.StartupPath, "_cytaVan_Config.xml")
             Assert.Contains("Codice=""T2""", File.ReadAllText(config))
             ' Se il file non si può riscrivere, lo dice.
-            File.Delete(config)
-            Directory.CreateDirectory(config)
-            Try
-                bv.btnRegistraTracciati.PerformClick()
-            Finally
-                Directory.Delete(config)
-            End Try
+            NonScrivibile(config, Sub() bv.btnRegistraTracciati.PerformClick())
             mp.RibbonMenu.HideApplicationButtonContentControl()
             Voce(mp, "T2 - Paghe").PerformClick()
             mp.Close()
@@ -358,18 +356,14 @@ Public Class FileTests
         Dim prima = Elenco()
         mp.Show()
         ' Se le presenze non si possono salvare, l'uscita lo dice e si può restare.
-        Dim salvate = Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml")
-        File.Delete(salvate)
-        Directory.CreateDirectory(salvate)
-        Try
-            Using u As New Risponditore
-                u.Risposte.Enqueue("No")
-                mp.Close()
-                Assert.StartsWith("Salvataggio non riuscito:", u.Messaggi.Single)
-            End Using
-        Finally
-            Directory.Delete(salvate)
-        End Try
+        NonScrivibile(Path.Combine(Application.StartupPath, "_cytaVan_Presenze.xml"),
+                      Sub()
+                          Using u As New Risponditore
+                              u.Risposte.Enqueue("No")
+                              mp.Close()
+                              Assert.StartsWith("Salvataggio non riuscito:", u.Messaggi.Single)
+                          End Using
+                      End Sub)
         Assert.True(mp.Visible)
         mp.Close()
         timbrate.Clear()
