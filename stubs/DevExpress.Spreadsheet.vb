@@ -198,17 +198,4 @@ Namespace DevExpress.Spreadsheet
             Adattata = True
         End Sub
     End Class
-
-    ''' <summary>Foglio indicato per nome.</summary>
-    Partial Public Class Sheet
-        Public ReadOnly Property Name As String
-
-        Public Sub New(nome As String)
-            Name = nome
-        End Sub
-
-        Public Shared Widening Operator CType(nome As String) As Sheet
-            Return New Sheet(nome)
-        End Operator
-    End Class
 End Namespace

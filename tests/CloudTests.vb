@@ -155,14 +155,22 @@ Public Class CloudTests
             _URICLOUD = "https://localhost:9/api/ak"
             presenze_exportCloud(False)
             Assert.True(File.Exists(PercorsoBuffer))
+            Assert.False(FileReportDownload().Esito)
             _Server.Controllo(String.Format("paga|{0}|{1}", _Codice, PIVA))
             Esegui("/uit=u.csv /uec")
             _URICLOUD = "https://localhost:44399/api/ak"
+            ' Un invio interrotto lascia le timbrature nel buffer e non risulta riuscito.
+            _Server.Controllo("interrompi|1")
+            timbrate = New List(Of ipsTimbrate)
+            Assert.False(presenze_exportCloud(False).Esito)
+            Assert.True(File.Exists(PercorsoBuffer))
+            _Server.Controllo("interrompi|0")
             timbrate = New List(Of ipsTimbrate)
             presenze_exportCloud(False)
             Assert.Equal({Inviate}, Ricevute())
             Assert.False(File.Exists(PercorsoBuffer))
         Finally
+            _Server.Controllo("interrompi|0")
             OnlyNew = False
             CommandLine = False
         End Try

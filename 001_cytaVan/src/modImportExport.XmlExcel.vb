@@ -237,8 +237,8 @@ Partial Module modImportExport
         Return r
     End Function
 
-    Public Function _exportXLS_CreaTabellaPresenze(ByVal tableName As String) As Sheet
-        Dim tb As String = ""
+    Public Function _exportXLS_CreaTabellaPresenze(ByVal tableName As String) As String
+        Dim tb As String = "CREATE TABLE [" & tableName & "] ([Numero] int,[Dispositivo] int, [DataRilevata] datetime,[Ora] char(10), [CardID] float,[Nome_e_Cognome] char(255),[Tipo_Rilevazione] int,[Ingresso_Uscita] int);"
 
 
         Return tb

@@ -644,8 +644,10 @@ Partial Module modImportExport
 
                             ' The payload is the UTF-8 bytes of exportString and is sent under the
                             ' same name as the local copy in Cloud\Send. The local file is not what
-                            ' gets uploaded.
-                            FileUpload(fileName, System.Text.Encoding.UTF8.GetBytes(exportString))
+                            ' gets uploaded. A failed upload goes to the Catch below, as any other
+                            ' failure while sending.
+                            Dim Invio As RispostaFunzioni = FileUpload(fileName, System.Text.Encoding.UTF8.GetBytes(exportString))
+                            If Not Invio.Esito Then Throw New Exception(Invio.Messaggio)
 
                         Else
                             logVisualizza("Tabelle non configurate correttamente")

@@ -700,7 +700,9 @@ Module modWEB
                 End Select
 
             Catch ex As Exception
-
+                Risposta.Errore = True
+                Risposta.Messaggio = "Error accessing " & fileName & " - " & ex.Message
+                Return Risposta
             End Try
 
             Risposta.Esito = True
@@ -781,7 +783,8 @@ Module modWEB
                 End Select
 
             Catch ex As Exception
-
+                Risposta.Errore = True
+                Return Risposta
             End Try
 
             Risposta.Esito = True

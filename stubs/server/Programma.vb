@@ -134,6 +134,7 @@ Public Module Programma
                         If n = 0 Then Exit While
                         letti += n
                     End While
+                    If metodo = "POST" AndAlso porta <> PortaLicenze AndAlso ServerCloud.InviiInterrotti Then Exit Sub
                     Dim risposta As String
                     If porta = PortaLicenze Then
                         risposta = ServerLicenze.Rispondi(percorso)

@@ -7,6 +7,7 @@
 ' (unpaid) until a test's own control call pays it:
 '   GET /stub/azienda|Codice|PIVA|RagioneSociale[|Festivita|Turni]   (Festivita/Turni: 0 or 1)
 '   GET /stub/paga|Codice|PIVA
+'   GET /stub/interrompi|1 (or 0)   every upload (POST) is dropped with no answer (or served again)
 ' (plain http or https, on port 44399). These answer "OK" or "KO|messaggio".
 Imports System.Globalization
 
@@ -23,6 +24,9 @@ Public Module ServerCloud
     End Class
 
     Private ReadOnly Blocco As New Object
+
+    ''' <summary>Set by /stub/interrompi|1: the connection of each upload is closed with no answer.</summary>
+    Public InviiInterrotti As Boolean
 
     Private Function FileAziende() As String
         Return Path.Combine(CartellaDati, "aziende.txt")
@@ -146,6 +150,8 @@ Public Module ServerCloud
                 Dim az As Azienda = TrovaAzienda(aziende, campi(1), campi(2))
                 If az Is Nothing Then Return "KO|Azienda non trovata."
                 az.Scadenza = Date.Today.AddYears(1)
+            Case "interrompi"
+                InviiInterrotti = campi.Length > 1 AndAlso campi(1) = "1"
             Case Else
                 Return "KO|Comando di controllo sconosciuto."
         End Select
